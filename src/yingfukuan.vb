@@ -1,0 +1,184 @@
+Imports System.Data.OleDb
+Imports System.Data.SqlClient
+
+''' <summary>
+''' Payables screen. Each row of yingfu is one signed change to what is owed to a supplier.
+''' </summary>
+Public Class yingfukuan
+
+    Public Sub New()
+        MyBase.New()
+
+        '该调用是 Windows 窗体设计器所必需的。
+        InitializeComponent()
+
+    End Sub
+
+    Dim dsc As New DataSet
+    Dim cmc As New SqlDataAdapter
+
+    Private Sub Button1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button1.Click
+        Dim str As New ConnectionInfo
+        ' Inserts and deletes go to the SQL Server catalog fuzhuang, while Load and Button4 read
+        ' from the Jet file.
+        Dim strC As String = str.str & "initial catalog = fuzhuang"
+        Dim CN As New SqlConnection(strC)
+        Dim cmd As SqlCommand
+        CN.Open()
+        cmd = New SqlCommand
+        cmd.Connection = CN
+        ' A decrease is stored as a negative row, so summing money nets increases against
+        ' decreases. Entering 500 inserts -500.
+        cmd.Parameters.Add("@m", SqlDbType.Money).Value = -(CDec(TextBox4.Text))
+        ' SmallDateTime keeps minutes only, so seconds of Now are rounded away.
+        cmd.Parameters.Add("@shi", SqlDbType.SmallDateTime).Value = Now
+        cmd.Parameters.Add("@danwei", SqlDbType.NVarChar).Value = Trim(ComboBox1.Text)
+        cmd.CommandText = "insert into yingfu(shijian,danwei,money)values(@shi,@danwei,@m)"
+        cmd.ExecuteNonQuery()
+        MessageBox.Show("修改完成!")
+        CN.Close()
+
+    End Sub
+
+    Private Sub Button4_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button4.Click
+        Try
+            dsc.Clear()
+            Dim str As New ConnectionInfo
+            Dim cn As OleDbConnection
+            Dim cmd As OleDbCommand
+            Dim dscc As DataSet
+            Dim CmdS As OleDbDataAdapter
+            cn = New OleDbConnection("Provider=Microsoft.Jet.OLEDB.4.0;Data Source=d:\Data\zyjxc.mdb")
+            Dim reader As OleDbDataReader
+            Dim sr As Decimal
+            cn.Open()
+            cmd = New OleDbCommand
+            cmd.Connection = cn
+            dscc = New DataSet
+            cmc.SelectCommand.Parameters.Add("@danwei", SqlDbType.NVarChar).Value = ComboBox1.Text
+            ' Style 1 formats money with thousands separators and two decimals, e.g. 1234.5
+            ' becomes 1,234.50. The column is text, so the grid sorts it as strings.
+            cmc.SelectCommand.CommandText = "select shijian as 时间,danwei as 单位,CONVERT(varchar(50),money,1) as 金额 from yingfu where danwei=@danwei"
+            cmc.Fill(dscc, "yingfu")
+            DataGrid1.DataSource = dscc.Tables("yingfu")
+            CmdS = New OleDbDataAdapter
+            CmdS.SelectCommand = New OleDbCommand
+            CmdS.SelectCommand.Connection = cn
+            CmdS.SelectCommand.Parameters.Add("@danwei", SqlDbType.NVarChar).Value = ComboBox1.Text
+            CmdS.SelectCommand.CommandText = "select sum(money) from yingfu where danwei=@danwei"
+            reader = CmdS.SelectCommand.ExecuteReader()
+            reader.Read()
+            ' sum returns NULL when no row matches, and converting that to Decimal throws into the
+            ' Catch below.
+            sr = reader(0)
+            reader.Close()
+            Label5.Text = FormatNumber(sr, 2) & " 元"
+            cn.Close()
+
+        Catch ex As Exception
+            MessageBox.Show(ex.ToString)
+        End Try
+    End Sub
+
+    Private Sub yingfukuan_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
+        Try
+            Dim str As New ConnectionInfo
+            Dim cn As OleDbConnection
+            Dim CmD As OleDbDataAdapter
+            Dim ds As DataSet
+            Dim reader As OleDbDataReader
+            Dim sr As Decimal
+            cn = New OleDbConnection("Provider=Microsoft.Jet.OLEDB.4.0;Data Source=d:\Data\zyjxc.mdb")
+            cn.Open()
+            CmD = New OleDbDataAdapter
+            CmD.SelectCommand = New OleDbCommand
+            CmD.SelectCommand.Connection = cn
+            ' Each supplier appears once, sorted, as the combo's choices.
+            CmD.SelectCommand.CommandText = "select DISTINCT danwei from yingfu ORDER BY danwei"
+            ds = New DataSet
+            CmD.Fill(ds, "yingfu")
+            ComboBox1.DataSource = ds.Tables("yingfu")
+            ComboBox1.DisplayMember = "danwei"
+            Dim CmdS As OleDbDataAdapter
+            CmdS = New OleDbDataAdapter
+            CmdS.SelectCommand = New OleDbCommand
+            CmdS.SelectCommand.Connection = cn
+            ' This local dsc shadows the form-level field of the same name.
+            Dim dsc As DataSet
+            dsc = New DataSet
+            CmdS.SelectCommand.Parameters.Add("@danwei", SqlDbType.NVarChar).Value = ComboBox1.Text
+            CmdS.SelectCommand.CommandText = "select danwei as 单位,CONVERT(varchar(50),money,1) as 应付金额 from yingfu"
+            CmdS.Fill(dsc, "yingfu")
+            DataGrid1.DataSource = dsc.Tables("yingfu")
+
+            ' Total over all suppliers. The command reuses the connection that Fill left open,
+            ' because it was already open before Fill.
+            CmdS.SelectCommand.CommandText = "select sum(money) from yingfu"
+            reader = CmdS.SelectCommand.ExecuteReader()
+            reader.Read()
+            ' An empty table gives NULL here and the same exception path.
+            sr = reader(0)
+            reader.Close()
+            Label5.Text = FormatNumber(sr, 2) & " 元"
+            cn.Close()
+            cn.Dispose()
+        Catch ex As Exception
+            MessageBox.Show(ex.ToString)
+        End Try
+    End Sub
+
+    ''' <summary>
+    ''' Button7 is hidden and disabled in the designer. Its insert matches Button6.
+    ''' </summary>
+    Private Sub Button7_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button7.Click
+        Dim str As New ConnectionInfo
+        Dim strC As String = str.str & "initial catalog = fuzhuang"
+        Dim CN As New SqlConnection(strC)
+        Dim cmd As SqlCommand
+        CN.Open()
+        cmd = New SqlCommand
+        cmd.Connection = CN
+        cmd.Parameters.Add("@m", SqlDbType.Money).Value = CDec(TextBox4.Text)
+        cmd.Parameters.Add("@shi", SqlDbType.SmallDateTime).Value = Now
+        cmd.Parameters.Add("@danwei", SqlDbType.NVarChar).Value = Trim(ComboBox1.Text)
+        cmd.CommandText = "insert into yingfu(shijian,danwei,money)values(@shi,@danwei,@m)"
+        cmd.ExecuteNonQuery()
+        MessageBox.Show("保存完成!")
+        CN.Close()
+
+    End Sub
+
+    Private Sub Button6_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button6.Click
+        Dim str As New ConnectionInfo
+        Dim strC As String = str.str & "initial catalog = fuzhuang"
+        Dim CN As New SqlConnection(strC)
+        Dim cmd As SqlCommand
+        CN.Open()
+        cmd = New SqlCommand
+        cmd.Connection = CN
+        cmd.Parameters.Add("@m", SqlDbType.Money).Value = CDec(TextBox4.Text)
+        cmd.Parameters.Add("@shi", SqlDbType.SmallDateTime).Value = Now
+        cmd.Parameters.Add("@danwei", SqlDbType.NVarChar).Value = Trim(ComboBox1.Text)
+        cmd.CommandText = "insert into yingfu(shijian,danwei,money)values(@shi,@danwei,@m)"
+        cmd.ExecuteNonQuery()
+        MessageBox.Show("修改完成!")
+        CN.Close()
+    End Sub
+
+    Private Sub Button2_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button2.Click
+        Dim str As New ConnectionInfo
+        Dim strC As String = str.str & "initial catalog = fuzhuang"
+        Dim CN As New SqlConnection(strC)
+        Dim cmd As SqlCommand
+        CN.Open()
+        cmd = New SqlCommand
+        cmd.Connection = CN
+        cmd.Parameters.Add("@danwei", SqlDbType.NVarChar).Value = Trim(ComboBox1.Text)
+        ' Removes every row for the supplier, both increases and decreases, so their whole balance
+        ' leaves the totals. There is no confirmation step.
+        cmd.CommandText = "delete yingfu where danwei=@danwei"
+        cmd.ExecuteNonQuery()
+        MessageBox.Show("删除完成!")
+        CN.Close()
+    End Sub
+End Class
