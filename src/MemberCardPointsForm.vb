@@ -35,17 +35,6 @@ Public Class MemberCardPointsForm
     Dim cishu As Integer
     Dim jzriq As Date
 
-    Const GENERIC_READ = &H80000000
-    Const GENERIC_WRITE = &H40000000
-    Const OPEN_EXISTING = 3
-    Declare Function CreateFile Lib "kernel32" Alias "CreateFileA" _
-       (ByVal lpFileName As String, _
-       ByVal dwDesiredAccess As Integer, ByVal dwShareMode As Integer, _
-       ByVal lpSecurityAttributes As Integer, _
-       ByVal dwCreationDisposition As Integer, _
-       ByVal dwFlagsAndAttributes As Integer, _
-       ByVal hTemplateFile As Integer) As IntPtr
-
     Private Sub youkajiayou_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         Dim zs As New ConnectionInfo
         Dim kd As String

@@ -23,7 +23,7 @@ Partial Public Class SalesForm
     Dim chuzhi As String
     Dim ppshishou, ppzhaoling As String
 
-    Private Sub Button1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub Button1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button1.Click
         _creditCustomer = ""
 
         ' An empty or zero total in Label7 means there is no open sale, so nothing is written.
@@ -178,17 +178,17 @@ Partial Public Class SalesForm
             Me.dayin(thiscard)
         End If
     End Sub
-    Private Sub danjia_GotFocus(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub danjia_GotFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles danjia.GotFocus
         ' The IME is turned off so digits reach the price box directly, without a composition
         ' window.
         danjia.ImeMode = ImeMode.Off
     End Sub
-    Private Sub danjia_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs)
+    Private Sub danjia_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles danjia.KeyPress
         If e.KeyChar = Chr(13) Then
             shuliang.Focus()
         End If
     End Sub
-    Private Sub PrintDocument1_PrintPage(ByVal sender As Object, ByVal e As System.Drawing.Printing.PrintPageEventArgs)
+    Private Sub PrintDocument1_PrintPage(ByVal sender As Object, ByVal e As System.Drawing.Printing.PrintPageEventArgs) Handles PrintDocument1.PrintPage
         Dim printfont9 As New Font("宋体", 9)
         Dim printfont13 As New Font("宋体", 13)
         Dim ki As ConnectionInfo
@@ -206,7 +206,7 @@ Partial Public Class SalesForm
         e.Graphics.DrawString("优惠：" & _discount, printfont13, Brushes.Black, 50, 210)
         e.Graphics.DrawString("现金卡：" & chuzhi, printfont13, Brushes.Black, 50, 238)
     End Sub
-    Private Sub MenuItem1_Click_1(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub MenuItem1_Click_1(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MenuItem5.Click
         Dim tishizhi, message, xiabiao As String
         Dim canshu As Integer
         message = "请输入打折比例 如：85 代表原价的85% 即85折，输入完成按回车键！ "
@@ -219,7 +219,7 @@ Partial Public Class SalesForm
         Label29.Text = canshu
         bianhao.Focus()
     End Sub
-    Private Sub MenuItem2_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub MenuItem2_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MenuItem2.Click
         _creditCustomer = ""
         If Label7.Text = "" Or Label7.Text = "0" Then
             MessageBox.Show("没有未结账的销售单")
@@ -314,7 +314,7 @@ Partial Public Class SalesForm
             Me.dayin(thiscard)
         End If
     End Sub
-    Private Sub TextBox1_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs)
+    Private Sub TextBox1_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles TextBox1.KeyPress
         If e.KeyChar = Chr(13) Then
             Try
                 pjifen = Label7.Text
@@ -358,7 +358,7 @@ Partial Public Class SalesForm
         End If
     End Sub
 
-    Private Sub MenuItem3_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub MenuItem3_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MenuItem3.Click
         Dim SysHandle As IntPtr ' 文件句柄
         ' The call uses GENERIC_READ | GENERIC_WRITE, no sharing and OPEN_EXISTING, so it fails
         ' while another process holds LPT1.
@@ -378,11 +378,11 @@ Partial Public Class SalesForm
         myr.Close()
         Fs.Close()
     End Sub
-    Private Sub ComboBox2_SelectedIndexChanged(ByVal sender As Object, ByVal e As EventArgs)
+    Private Sub ComboBox2_SelectedIndexChanged(ByVal sender As Object, ByVal e As EventArgs) Handles ComboBox2.SelectedIndexChanged
         bianhao.Focus()
     End Sub
 
-    Private Sub TextBox1_TextChanged(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub TextBox1_TextChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles TextBox1.TextChanged
         ' This narrows full-width digits and letters from an IME to half-width, so the text
         ' matches stored card numbers and phone numbers.
         TextBox1.Text = StrConv(TextBox1.Text, VbStrConv.Narrow)
@@ -390,10 +390,39 @@ Partial Public Class SalesForm
         ' continue.
         TextBox1.SelectionStart = Len(TextBox1.Text)
     End Sub
-    Private Sub danjia_TextChanged(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub danjia_TextChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles danjia.TextChanged
         ' This narrows full-width input to half-width so the price can be converted to a number.
         danjia.Text = StrConv(danjia.Text, VbStrConv.Narrow)
         danjia.SelectionStart = Len(danjia.Text)
+    End Sub
+
+    ''' <summary>
+    ''' Adds the sale total to the payment of its code (1 现金, 2 银行卡, 3 现金卡, 4 挂账) and the
+    ''' sale's discount to _discount, then prints the receipt, which closes the sale. Code 0 (退出)
+    ''' or any other code prints nothing.
+    ''' </summary>
+    Private Sub dayin(ByVal fangshi As Integer)
+        Select Case fangshi
+            Case 1
+                xianjin = CDec(xianjin) + CDec(Label7.Text)
+            Case 2
+                yinhang = CDec(yinhang) + CDec(Label7.Text)
+            Case 3
+                chuzhi = CDec(chuzhi) + CDec(Label7.Text)
+            Case 4
+                guazhang = CDec(guazhang) + CDec(Label7.Text)
+            Case Else
+                Exit Sub
+        End Select
+        _discount = CDec(_discount) + CDec(Label19.Text)
+        PrintDocument4.Print()
+    End Sub
+
+    ''' <summary>
+    ''' Prints the daily summary slip with the payment totals of this session.
+    ''' </summary>
+    Private Sub MenuItem6_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MenuItem6.Click
+        PrintDocument1.Print()
     End Sub
 
 End Class

@@ -12,7 +12,7 @@ Partial Public Class SalesForm
     ''' Prices the scanned item, writes one xiaoshou sale row and one huizong summary row, lowers
     ''' kucun stock, refreshes the unprinted-sales grid and warns on low stock.
     ''' </summary>
-    Private Sub DataGridView2_CellDoubleClick(ByVal sender As System.Object, ByVal e As System.Windows.Forms.DataGridViewCellEventArgs)
+    Private Sub DataGridView2_CellDoubleClick(ByVal sender As System.Object, ByVal e As System.Windows.Forms.DataGridViewCellEventArgs) Handles DataGridView2.CellDoubleClick
         Dim xh As String '获得点中的行
         ' Column 0 of the clicked row holds the barcode, matched against kucun.tiaoma everywhere
         ' below.
@@ -226,10 +226,9 @@ Partial Public Class SalesForm
                     End While
                     mqyhr3.Close()
 
-                    ' This Integer shadows the field, so the remaining quantity is rounded. 10 -
-                    ' 2.5 leaves 7.5, which is stored and checked as 8.
-                    Dim kushu As Integer '更新后的库存数量
-                    kushu = Convert.ToInt32(youkucm - CDec(shuliang.Text))
+                    ' This local shadows the field and keeps the decimals: 10 - 2.5 leaves 7.5.
+                    Dim kushu As Decimal '更新后的库存数量
+                    kushu = youkucm - CDec(shuliang.Text)
                     ' Remaining stock valued at the sold price (shoujiamoney) and at cost price
                     ' (money).
                     youk = (youkucm - CDec(shuliang.Text)) * danj
@@ -272,7 +271,7 @@ Partial Public Class SalesForm
                     Dim zhi As String, jinggao As Integer
                     jinggao = zhucebiao.baojing
                     zhi = "库存数量还剩：" & kushu
-                    ' Warns when the rounded remaining stock is at or below the baojing threshold.
+                    ' Warns when the remaining stock is at or below the baojing threshold.
                     If kushu <= jinggao Then
                         MessageBox.Show(zhi)
                     End If
@@ -333,7 +332,7 @@ Partial Public Class SalesForm
     ''' Manual sale price. dj is an Integer, so 12.6 becomes 13, and text that does not convert to a
     ''' number throws.
     ''' </summary>
-    Private Sub MenuItem4_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub MenuItem4_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MenuItem4.Click
         Dim dj As Integer
         Dim zhi As String
         Dim shus As String
@@ -344,7 +343,7 @@ Partial Public Class SalesForm
         Me.bianhao.Focus()
     End Sub
 
-    Private Sub xiaoshou_Load(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub xiaoshou_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
         bianhao.Focus()
         Dim zhucebiao As New ConnectionInfo
         Me._counter = zhucebiao.tai()

@@ -22,7 +22,7 @@ Partial Public Class SalesForm
     ''' lines and resets the form for the next sale. Rows start 20 below st and st grows by 25 per
     ''' row, so three lines leave st at 180 and the total at 220.
     ''' </summary>
-    Private Sub PrintDocument4_PrintPage(ByVal sender As System.Object, ByVal e As System.Drawing.Printing.PrintPageEventArgs)
+    Private Sub PrintDocument4_PrintPage(ByVal sender As System.Object, ByVal e As System.Drawing.Printing.PrintPageEventArgs) Handles PrintDocument4.PrintPage
         Dim font As New Font("宋体", 14)
         Dim fontItem As New Font("宋体", 9)
         ' prdazhe sums the discount column over all lines. It is reset here and again after
@@ -119,18 +119,18 @@ Partial Public Class SalesForm
         zhexian.CommandText = "delete from xiaoshou where zhuangtai='" & zhuangt & "'"
         zhexian.ExecuteNonQuery()
         ' Setting the grid's source to Nothing empties the pending-line grid. The fields below go
-        ' back to quantity 1 and price 0.
+        ' back to quantity 1, an empty price box and a running total of 0.
         myDataSet = Nothing
         DataGridView1.DataSource = myDataSet
         prdazhe = "0"
         shuliang.Text = "1"
-        danjia.Text = "0"
+        danjia.Text = ""
         bianhao.Text = ""
         cshishou = Nothing
         count = 0
         Label12.Text = ""
         Label3.Text = ""
-        Label7.Text = ""
+        Label7.Text = "0"
         leibie.Text = ""
         Label19.Text = "0"
         myConnection.Close()
@@ -147,7 +147,7 @@ Partial Public Class SalesForm
     ''' row exists from the stock unit to that unit, its price is used. Otherwise the stock selling
     ''' price is used. Any failure leaves the price blank.
     ''' </summary>
-    Private Sub ComboBox3_SelectedIndexChanged(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub ComboBox3_SelectedIndexChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles ComboBox3.SelectedIndexChanged
         Try
             Dim zhucebiao As New ConnectionInfo
             _counter = zhucebiao.tai()
@@ -211,7 +211,7 @@ Partial Public Class SalesForm
     ''' Enter in the unit box runs the same price lookup as a change of selection. Keep both copies
     ''' in step.
     ''' </summary>
-    Private Sub ComboBox3_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs)
+    Private Sub ComboBox3_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles ComboBox3.KeyPress
         If e.KeyChar = Chr(13) Then
             Try
                 Dim zhucebiao As New ConnectionInfo

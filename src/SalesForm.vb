@@ -44,7 +44,7 @@ Partial Public Class SalesForm
     ''' Enter in the quantity box completes the sale: it prices the item, records it in xiaoshou,
     ''' lowers stock in kucun, adds a huizong row and refreshes the grid of unprinted lines.
     ''' </summary>
-    Private Sub shuliang_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs)
+    Private Sub shuliang_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles shuliang.KeyPress
         If e.KeyChar = Chr(13) Then
             If bianhao.Text = "" Then
                 Button1.Focus()
@@ -54,7 +54,7 @@ Partial Public Class SalesForm
                 Dim ma As New ConnectionInfo
                 _counter = ma.tai
 
-                Dim excon As New OleDbConnection("Provider=Microsoft.Jet.OLEDB.4.0;Data Source=d:\Data\jalteren.mdb")
+                Dim excon As New OleDbConnection("Provider=Microsoft.Jet.OLEDB.4.0;Data Source=d:\Data\zyjxc.mdb")
                 excon.Open()
                 Dim excoms As New OleDbCommand
                 excoms.Connection = excon
@@ -349,7 +349,7 @@ Partial Public Class SalesForm
         End If
     End Sub
 
-    Private Sub bianhao_GotFocus(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub bianhao_GotFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles bianhao.GotFocus
         ' Turns the input method off so scanner keystrokes arrive as plain characters in the
         ' barcode box.
         bianhao.ImeMode = Windows.Forms.ImeMode.Off
@@ -359,7 +359,7 @@ Partial Public Class SalesForm
     ''' Enter in the barcode box only looks the item up and fills the price. With no exact match it
     ''' opens a list of similar barcodes; the sale itself is recorded from the quantity box.
     ''' </summary>
-    Private Sub bianhao_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs)
+    Private Sub bianhao_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles bianhao.KeyPress
         If e.KeyChar = Chr(13) Then
             If bianhao.Text = "" Then
                 Button1.Focus()
@@ -368,7 +368,7 @@ Partial Public Class SalesForm
                 biao = bianhao.Text
                 Dim ma As New ConnectionInfo
                 _counter = ma.tai
-                Dim excon As New OleDbConnection("Provider=Microsoft.Jet.OLEDB.4.0;Data Source=d:\Data\jalteren.mdb")
+                Dim excon As New OleDbConnection("Provider=Microsoft.Jet.OLEDB.4.0;Data Source=d:\Data\zyjxc.mdb")
                 excon.Open()
                 Dim excoms As New OleDbCommand
                 excoms.Connection = excon
@@ -516,10 +516,10 @@ Partial Public Class SalesForm
     ''' <summary>
     ''' Sends focus on the form straight to the barcode box so that scans always land there.
     ''' </summary>
-    Private Sub xiaoshou_GotFocus(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub xiaoshou_GotFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.GotFocus
         bianhao.Focus()
     End Sub
-    Private Sub MenuItem1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub MenuItem1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MenuItem1.Click
         Me.Dispose()
         Me.Close()
         Me.Dispose()

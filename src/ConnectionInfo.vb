@@ -1,0 +1,51 @@
+''' <summary>
+''' The program's settings, read from the appSettings of the program's App.config.
+''' </summary>
+Public Class ConnectionInfo
+    Private Shared Function setting(ByVal key As String) As String
+        Return Configuration.ConfigurationManager.AppSettings(key)
+    End Function
+
+    ''' <summary>Operator's login name.</summary>
+    Public Function name() As String
+        Return setting("name")
+    End Function
+
+    ''' <summary>Counter number.</summary>
+    Public Function tai() As String
+        Return setting("tai")
+    End Function
+
+    ''' <summary>是 when card tiers give discounts.</summary>
+    Public Function jibie() As String
+        Return setting("jibie")
+    End Function
+
+    ''' <summary>yes to ask for a salesperson number with each sale.</summary>
+    Public Function shouhuo() As String
+        Return setting("shouhuo")
+    End Function
+
+    ''' <summary>Stock alert quantity.</summary>
+    Public Function baojing() As Integer
+        Return CInt(setting("baojing"))
+    End Function
+
+    Public Function fangshi() As String
+        Return setting("fangshi")
+    End Function
+
+    Public Function ruku() As String
+        Return setting("ruku")
+    End Function
+
+    ''' <summary>SQL Server connection prefix; callers append "initial catalog = ...".</summary>
+    Public Function str() As String
+        Return setting("str")
+    End Function
+
+    ''' <summary>SQL Server connection prefix for the card catalog.</summary>
+    Public Function strr() As String
+        Return setting("strr")
+    End Function
+End Class
