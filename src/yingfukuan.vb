@@ -19,8 +19,7 @@ Public Class yingfukuan
 
     Private Sub Button1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button1.Click
         Dim str As New ConnectionInfo
-        ' Inserts and deletes go to the SQL Server catalog fuzhuang, while Load and Button4 read
-        ' from the Jet file.
+        ' Payables live in the SQL Server catalog fuzhuang, which Load and Button4 read too.
         Dim strC As String = str.str & "initial catalog = fuzhuang"
         Dim CN As New SqlConnection(strC)
         Dim cmd As SqlCommand
@@ -44,25 +43,27 @@ Public Class yingfukuan
         Try
             dsc.Clear()
             Dim str As New ConnectionInfo
-            Dim cn As OleDbConnection
-            Dim cmd As OleDbCommand
+            Dim cn As SqlConnection
+            Dim cmd As SqlCommand
             Dim dscc As DataSet
-            Dim CmdS As OleDbDataAdapter
-            cn = New OleDbConnection("Provider=Microsoft.Jet.OLEDB.4.0;Data Source=d:\Data\zyjxc.mdb")
-            Dim reader As OleDbDataReader
+            Dim CmdS As SqlDataAdapter
+            cn = New SqlConnection(str.str & "initial catalog = fuzhuang")
+            Dim reader As SqlDataReader
             Dim sr As Decimal
             cn.Open()
-            cmd = New OleDbCommand
+            cmd = New SqlCommand
             cmd.Connection = cn
             dscc = New DataSet
+            cmc.SelectCommand = New SqlCommand
+            cmc.SelectCommand.Connection = cn
             cmc.SelectCommand.Parameters.Add("@danwei", SqlDbType.NVarChar).Value = ComboBox1.Text
             ' Style 1 formats money with thousands separators and two decimals, e.g. 1234.5
             ' becomes 1,234.50. The column is text, so the grid sorts it as strings.
             cmc.SelectCommand.CommandText = "select shijian as 时间,danwei as 单位,CONVERT(varchar(50),money,1) as 金额 from yingfu where danwei=@danwei"
             cmc.Fill(dscc, "yingfu")
             DataGrid1.DataSource = dscc.Tables("yingfu")
-            CmdS = New OleDbDataAdapter
-            CmdS.SelectCommand = New OleDbCommand
+            CmdS = New SqlDataAdapter
+            CmdS.SelectCommand = New SqlCommand
             CmdS.SelectCommand.Connection = cn
             CmdS.SelectCommand.Parameters.Add("@danwei", SqlDbType.NVarChar).Value = ComboBox1.Text
             CmdS.SelectCommand.CommandText = "select sum(money) from yingfu where danwei=@danwei"
@@ -83,15 +84,15 @@ Public Class yingfukuan
     Private Sub yingfukuan_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         Try
             Dim str As New ConnectionInfo
-            Dim cn As OleDbConnection
-            Dim CmD As OleDbDataAdapter
+            Dim cn As SqlConnection
+            Dim CmD As SqlDataAdapter
             Dim ds As DataSet
-            Dim reader As OleDbDataReader
+            Dim reader As SqlDataReader
             Dim sr As Decimal
-            cn = New OleDbConnection("Provider=Microsoft.Jet.OLEDB.4.0;Data Source=d:\Data\zyjxc.mdb")
+            cn = New SqlConnection(str.str & "initial catalog = fuzhuang")
             cn.Open()
-            CmD = New OleDbDataAdapter
-            CmD.SelectCommand = New OleDbCommand
+            CmD = New SqlDataAdapter
+            CmD.SelectCommand = New SqlCommand
             CmD.SelectCommand.Connection = cn
             ' Each supplier appears once, sorted, as the combo's choices.
             CmD.SelectCommand.CommandText = "select DISTINCT danwei from yingfu ORDER BY danwei"
@@ -99,9 +100,9 @@ Public Class yingfukuan
             CmD.Fill(ds, "yingfu")
             ComboBox1.DataSource = ds.Tables("yingfu")
             ComboBox1.DisplayMember = "danwei"
-            Dim CmdS As OleDbDataAdapter
-            CmdS = New OleDbDataAdapter
-            CmdS.SelectCommand = New OleDbCommand
+            Dim CmdS As SqlDataAdapter
+            CmdS = New SqlDataAdapter
+            CmdS.SelectCommand = New SqlCommand
             CmdS.SelectCommand.Connection = cn
             ' This local dsc shadows the form-level field of the same name.
             Dim dsc As DataSet
