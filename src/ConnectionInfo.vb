@@ -1,9 +1,11 @@
 ''' <summary>
-''' The program's settings, read from the appSettings of the program's App.config.
+''' The program's settings, read from the appSettings of the program's App.config at each call, so
+''' a changed setting holds from the next call on.
 ''' </summary>
 Public Class ConnectionInfo
     Private Shared Function setting(ByVal key As String) As String
-        Return Configuration.ConfigurationManager.AppSettings(key)
+        Dim file As New Configuration.ExeConfigurationFileMap With {.ExeConfigFilename = AppDomain.CurrentDomain.SetupInformation.ConfigurationFile}
+        Return Configuration.ConfigurationManager.OpenMappedExeConfiguration(file, Configuration.ConfigurationUserLevel.None).AppSettings.Settings(key).Value
     End Function
 
     ''' <summary>Operator's login name.</summary>

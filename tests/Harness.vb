@@ -11,7 +11,7 @@ Public Class Harness
     Implements IDisposable
 
     Private Shared ReadOnly ConfigFile As String = AppDomain.CurrentDomain.SetupInformation.ConfigurationFile
-    Private Shared ReadOnly ShippedConfig As String = IO.File.ReadAllText(ConfigFile)
+    Private Shared ReadOnly ShippedConfig As String = IO.File.ReadAllText(IO.Path.Combine(IO.Path.GetDirectoryName(ConfigFile), "part.exe.config"))
     Public ReadOnly Folder As String = IO.Path.Combine(IO.Path.GetTempPath(), "zyjxc-" & Guid.NewGuid().ToString("N"))
     Private ReadOnly _forms As New List(Of Form)
 
@@ -20,7 +20,6 @@ Public Class Harness
         Environment.SetEnvironmentVariable("JET_ROOT", Folder)
         Environment.CurrentDirectory = Folder
         IO.File.WriteAllText(ConfigFile, ShippedConfig)
-        Configuration.ConfigurationManager.RefreshSection("appSettings")
         Exec(Schema("zyjxc.sql"))
     End Sub
 
@@ -29,11 +28,10 @@ Public Class Harness
     End Function
 
     Public Sub Setting(ByVal key As String, ByVal value As String)
-        Dim map As New Configuration.ExeConfigurationFileMap With {.ExeConfigFilename = ConfigFile}
-        Dim config = Configuration.ConfigurationManager.OpenMappedExeConfiguration(map, Configuration.ConfigurationUserLevel.None)
-        config.AppSettings.Settings(key).Value = value
-        config.Save()
-        Configuration.ConfigurationManager.RefreshSection("appSettings")
+        Dim config As New Xml.XmlDocument
+        config.Load(ConfigFile)
+        CType(config.SelectSingleNode("//appSettings/add[@key='" & key & "']"), Xml.XmlElement).SetAttribute("value", value)
+        config.Save(ConfigFile)
     End Sub
 
     ''' <summary>Starts a SQL Server stand-in on a free port over this test's folder and points str at it.</summary>
