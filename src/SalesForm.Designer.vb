@@ -24,6 +24,7 @@ Partial Public Class SalesForm
     Friend WithEvents RadioButton1 As System.Windows.Forms.RadioButton
     Friend WithEvents Label14 As System.Windows.Forms.Label
     Friend WithEvents MainMenu1 As System.Windows.Forms.MainMenu
+    Friend WithEvents MenuItem7 As System.Windows.Forms.MenuItem
     Friend WithEvents MenuItem1 As System.Windows.Forms.MenuItem
     Friend WithEvents MenuItem5 As System.Windows.Forms.MenuItem
     Friend WithEvents MenuItem2 As System.Windows.Forms.MenuItem
@@ -69,6 +70,7 @@ Partial Public Class SalesForm
         Me.DataGridView1 = New System.Windows.Forms.DataGridView()
         Me.DataGridView2 = New System.Windows.Forms.DataGridView()
         Me.MainMenu1 = New System.Windows.Forms.MainMenu(Me.components)
+        Me.MenuItem7 = New System.Windows.Forms.MenuItem()
         Me.MenuItem1 = New System.Windows.Forms.MenuItem()
         Me.MenuItem5 = New System.Windows.Forms.MenuItem()
         Me.MenuItem2 = New System.Windows.Forms.MenuItem()
@@ -228,7 +230,6 @@ Partial Public Class SalesForm
         '
         'Label7
         '
-        Me.Label7.Font = New System.Drawing.Font("宋体", 15.0!)
         Me.Label7.Location = New System.Drawing.Point(75, 88)
         Me.Label7.Name = "Label7"
         Me.Label7.Size = New System.Drawing.Size(150, 28)
@@ -330,7 +331,13 @@ Partial Public Class SalesForm
         '
         'MainMenu1
         '
-        Me.MainMenu1.MenuItems.AddRange(New System.Windows.Forms.MenuItem() {Me.MenuItem1, Me.MenuItem5, Me.MenuItem2, Me.MenuItem3, Me.MenuItem4, Me.MenuItem6})
+        Me.MainMenu1.MenuItems.AddRange(New System.Windows.Forms.MenuItem() {Me.MenuItem7})
+        '
+        'MenuItem7
+        '
+        Me.MenuItem7.Index = 0
+        Me.MenuItem7.Text = "功能"
+        Me.MenuItem7.MenuItems.AddRange(New System.Windows.Forms.MenuItem() {Me.MenuItem1, Me.MenuItem5, Me.MenuItem2, Me.MenuItem3, Me.MenuItem4, Me.MenuItem6})
         '
         'MenuItem1
         '
