@@ -48,7 +48,7 @@ Partial Class TransferQueryForm
         Me.DataGrid1.PreferredColumnWidth = 110
         Me.DataGrid1.RowHeadersVisible = False
         Me.DataGrid1.Size = New System.Drawing.Size(1237, 740)
-        Me.DataGrid1.TabIndex = 0
+        Me.DataGrid1.TabIndex = 6
         '
         'DateTimePicker1
         '
