@@ -66,6 +66,11 @@ Public Class Harness
         Return result
     End Function
 
+    ''' <summary>Each row of a table as its values joined by "|".</summary>
+    Public Shared Function Cells(ByVal table As DataTable) As List(Of String)
+        Return table.Rows.Cast(Of DataRow)().Select(Function(r) String.Join("|", r.ItemArray)).ToList()
+    End Function
+
     ''' <summary>Creates and shows a form, answering any box its Load opens.</summary>
     Public Function Open(Of T As {Form, New})(ParamArray answers() As String) As T
         Dim form As T = Nothing

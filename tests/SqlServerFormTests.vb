@@ -10,10 +10,6 @@ Public Class SqlServerFormTests
         h.Dispose()
     End Sub
 
-    Private Shared Function Cells(ByVal table As DataTable) As List(Of String)
-        Return table.Rows.Cast(Of DataRow)().Select(Function(r) String.Join("|", r.ItemArray)).ToList()
-    End Function
-
     <Fact>
     Public Sub PurchasePriceOnlyForSaAndSalePrice()
         h.Exec("insert into kucun(bianhao,danjia,shoujia) values('6901',15,25)", "fuzhuang.db")
@@ -34,11 +30,11 @@ Public Class SqlServerFormTests
         h.Exec("insert into yingfu values('2026-12-01 10:00:00','钢厂',1234.5); insert into yingfu values('2026-12-02 10:00:00','水泥厂',-200); insert into yingfu values('2026-12-03 10:00:00','钢厂',100)", "fuzhuang.db")
         Dim form = h.Open(Of yingfukuan)()
         Assert.Equal({"水泥厂", "钢厂"}, CType(form.ComboBox1.DataSource, DataTable).Rows.Cast(Of DataRow)().Select(Function(r) CStr(r(0))))
-        Assert.Equal({"钢厂|1,234.50", "水泥厂|-200.00", "钢厂|100.00"}, Cells(form.DataGrid1.DataSource))
+        Assert.Equal({"钢厂|1,234.50", "水泥厂|-200.00", "钢厂|100.00"}, Harness.Cells(form.DataGrid1.DataSource))
         Assert.Equal("1,134.50 元", form.Label5.Text)
         form.ComboBox1.Text = "钢厂"
         Harness.Answer(Sub() form.Button4.PerformClick())
-        Assert.Equal({"2026-12-01 10:00:00|钢厂|1,234.50", "2026-12-03 10:00:00|钢厂|100.00"}, Cells(form.DataGrid1.DataSource))
+        Assert.Equal({"2026-12-01 10:00:00|钢厂|1,234.50", "2026-12-03 10:00:00|钢厂|100.00"}, Harness.Cells(form.DataGrid1.DataSource))
         Assert.Equal("1,334.50 元", form.Label5.Text)
         form.TextBox4.Text = "500"
         Assert.Equal({"修改完成!"}, Harness.Answer(Sub() form.Button6.PerformClick()))
@@ -69,6 +65,6 @@ Public Class SqlServerFormTests
         form.Button1.PerformClick()
         Dim table = CType(form.DataGrid1.DataSource, DataSet).Tables("tiaohuo")
         Assert.Equal("时间", table.Columns(0).ColumnName)
-        Assert.Equal({"2026-12-05 00:00:30|A1|3.00|1,234.50|调入|01|02", "2026-12-07 23:59:00|A2|2.00|20.00|调出|01|03"}, Cells(table))
+        Assert.Equal({"2026-12-05 00:00:30|A1|3.00|1,234.50|调入|01|02", "2026-12-07 23:59:00|A2|2.00|20.00|调出|01|03"}, Harness.Cells(table))
     End Sub
 End Class
