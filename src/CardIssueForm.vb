@@ -41,6 +41,7 @@ Public Class CardIssueForm
             '存在
             If thecount > 0 Then
                 Label14.Text = "此卡已存在"
+                sqlconnection1.Close()
                 Exit Sub
             End If
 
@@ -115,6 +116,7 @@ Public Class CardIssueForm
                 '存在
                 If thecount > 0 Then
                     Label14.Text = "此卡已存在"
+                    sqlconnection1.Close()
                     Exit Sub
                 End If
 
@@ -172,6 +174,7 @@ Public Class CardIssueForm
                 Exit Sub
             Else
                 If MessageBox.Show("数据删除后有可能会无法恢复，是否确认删除？", "", MessageBoxButtons.YesNo) = Windows.Forms.DialogResult.No Then
+                    sqlconnection2.Close()
                     Exit Sub
                 End If
 

@@ -65,7 +65,7 @@ Public Class MemberCardPointsForm
                 con1.Open()
                 Dim com1 As New OleDbCommand
                 com1.Connection = con1
-                com1.CommandText = "select youhui,zhekou,leixing,jifen,name,zongjifen,cardkey,yhfangshi from huiyuanka where cardkey=?"
+                com1.CommandText = "select youhui,zhekou,leixing,jifen,name,zongjifen,cardkey,yhfangshi,jzriqi from huiyuanka where cardkey=?"
                 com1.Parameters.AddWithValue("?", TextBox2.Text)
                 Dim dr As OleDbDataReader
                 dr = com1.ExecuteReader()
@@ -83,9 +83,11 @@ Public Class MemberCardPointsForm
                     huiyuanjifen = dr(5)
                     cardkey1 = dr(6)
                     Me.Label8.Text = dr(7)
-
+                    If Not IsDBNull(dr(8)) Then ri = dr(8)
                 End While
                 If cardkey1 = "" Then
+                    dr.Close()
+                    con1.Close()
                     TextBox2.Focus()
                     Exit Sub
                 End If
@@ -181,29 +183,38 @@ Public Class MemberCardPointsForm
         constr = zs.strr & "initial catalog = fzcard"
         Dim con1 As New OleDbConnection("Provider=Microsoft.Jet.OLEDB.4.0;Data Source=d:\Data\zyjxc.mdb")
         con1.Open()
-        Dim com1 As New OleDbCommand
-        com1.Connection = con1
-        Dim xjifen As Decimal
-        Dim jifen1, jifen2 As String
-        jifen1 = ""
-        com1.CommandText = "insert into fanhuanjilu(shijian,kahao,xiangmu,fanhuanjifen)" _
-        & "values('" & Now & "',?,'" & jifen1 & "','" & Label14.Text & "')"
-        com1.Parameters.AddWithValue("?", TextBox2.Text)
-        com1.ExecuteNonQuery()
+        Try
+            Dim com1 As New OleDbCommand
+            com1.Connection = con1
+            Dim xjifen As Decimal
+            Dim jifen1, jifen2 As String
+            jifen1 = ""
+            com1.Parameters.AddWithValue("?", TextBox2.Text)
 
-        Dim dr As OleDbDataReader
-        com1.CommandText = "select jifen from huiyuanka where cardkey=?"
-        dr = com1.ExecuteReader()
-        dr.Read()
-        xjifen = dr(0)
-        dr.Close()
-        jifen2 = xjifen - CInt(TextBox1.Text)
-        com1.Parameters.Add("@xjifen", SqlDbType.Decimal).Value = xjifen - CInt(TextBox1.Text)
-        com1.CommandText = "update huiyuanka set jifen='" & (jifen2) & "' where cardkey=?"
-        com1.ExecuteNonQuery()
-        con1.Close()
-        con1.Dispose()
-        MessageBox.Show("完成")
+            Dim dr As OleDbDataReader
+            com1.CommandText = "select jifen from huiyuanka where cardkey=?"
+            dr = com1.ExecuteReader()
+            dr.Read()
+            xjifen = dr(0)
+            dr.Close()
+            If CInt(TextBox1.Text) > xjifen Then MessageBox.Show("积分不足！") : Exit Sub
+            jifen2 = xjifen - CInt(TextBox1.Text)
+            com1.Parameters.Add("@xjifen", SqlDbType.Decimal).Value = xjifen - CInt(TextBox1.Text)
+            com1.CommandText = "update huiyuanka set jifen='" & (jifen2) & "' where cardkey=?"
+            com1.ExecuteNonQuery()
+            ' The log is written once the balance has been lowered, with the points redeemed.
+            com1.CommandText = "insert into fanhuanjilu(shijian,kahao,xiangmu,fanhuanjifen)" _
+            & "values('" & Now & "',?,'" & jifen1 & "','" & CInt(TextBox1.Text) & "')"
+            com1.ExecuteNonQuery()
+            Label14.Text = FormatNumber(jifen2, 2)
+            jifen = jifen2
+            MessageBox.Show("完成")
+        Catch ex As Exception
+            MessageBox.Show(ex.ToString)
+        Finally
+            con1.Close()
+            con1.Dispose()
+        End Try
     End Sub
 
     Private Sub MenuItem2_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MenuItem2.Click
@@ -233,7 +244,7 @@ Public Class MemberCardPointsForm
         zongm = 0
         Try
             pkahao = TextBox2.Text
-            pjifen = Label14.Text
+            pjifen = TextBox3.Text
             pzongjifen = FormatNumber(CDec(Label14.Text) + CDec(TextBox3.Text), 2)
             Dim str1 As String
             Dim str As String
@@ -275,7 +286,7 @@ Public Class MemberCardPointsForm
             com1.Parameters.AddWithValue("?", If(na, ""))
             com1.ExecuteNonQuery()
             com1.Parameters.Clear()
-            com1.CommandText = "update huiyuanka set zongjifen='" & newjifen & "',jifen='" & newjifen & "' where cardkey=?"
+            com1.CommandText = "update huiyuanka set zongjifen='" & (jine + CDec(Label21.Text)) & "',jifen='" & newjifen & "' where cardkey=?"
             com1.Parameters.AddWithValue("?", TextBox2.Text)
             com1.ExecuteNonQuery()
             jj = zs.jibie
@@ -304,7 +315,6 @@ Public Class MemberCardPointsForm
                 End If
             Catch ex As Exception
                 MessageBox.Show(ex.ToString)
-                Exit Sub
             End Try
 
             con1.Close()

@@ -42,7 +42,7 @@ Public Class MemberCardPointsFormTests
         AddHandler form.PrintDocument1.PrintPage, Sub() printed += 1
         form.TextBox3.Text = "1900"
         Assert.Equal({"积分保存成功!"}, Harness.Answer(Sub() form.Button5.PerformClick()))
-        Assert.Equal({"2020|2020|金卡"}, h.Rows("select jifen,zongjifen,yhfangshi from huiyuanka"))
+        Assert.Equal({"2020|2200|金卡"}, h.Rows("select jifen,zongjifen,yhfangshi from huiyuanka"))
         Assert.Equal({"积分卡|8001|1900|001|2020|李四"}, h.Rows("select fangshi,cardkey,money,zhiban,jifen,nam from xiaofei"))
         Assert.Equal(1, printed)
         Assert.Equal("", form.TextBox2.Text)
@@ -58,12 +58,25 @@ Public Class MemberCardPointsFormTests
     End Sub
 
     <Fact>
-    Public Sub RedeemsPoints()
+    Public Sub RedeemsPointsAndAddsTheNextPurchaseToTheNewBalance()
+        h.Setting("jibie", "否")
         Dim form = LookUp()
         form.TextBox1.Text = "50"
         Assert.Equal({"完成"}, Harness.Answer(Sub() form.Button4.PerformClick()))
         Assert.Equal({"70|300"}, h.Rows("select jifen,zongjifen from huiyuanka"))
-        Assert.Equal({"8001|120"}, h.Rows("select kahao,fanhuanjifen from fanhuanjilu"))
+        Assert.Equal({"8001|50"}, h.Rows("select kahao,fanhuanjifen from fanhuanjilu"))
+        form.TextBox3.Text = "100"
+        Harness.Answer(Sub() form.Button5.PerformClick())
+        Assert.Equal({"170|400"}, h.Rows("select jifen,zongjifen from huiyuanka"))
+    End Sub
+
+    <Fact>
+    Public Sub RedeemingForAnUnknownCardShowsTheErrorAndLogsNothing()
+        Dim form = h.Open(Of MemberCardPointsForm)()
+        form.TextBox2.Text = "9999"
+        form.TextBox1.Text = "50"
+        Assert.Contains("No data exists", Assert.Single(Harness.Answer(Sub() form.Button4.PerformClick())))
+        Assert.Empty(h.Rows("select kahao from fanhuanjilu"))
     End Sub
 
     <Fact>
