@@ -51,9 +51,13 @@ Partial Public Class SalesForm
             Dim hyk As New ConnectionInfo()
             Dim nam2 As String
             nam2 = hyk.fangshi()
-            ' This is assigned to an Integer, so a blank or non-numeric entry, including Cancel,
-            ' throws here before anything is written.
-            thiscard = InputBox(message, tishizhi, fangshi, 300, 100)
+            ' A blank or non-numeric entry, Cancel included, reads as 0; 0 (退出) or any code
+            ' outside 1 to 4 leaves the sale open before anything is written.
+            thiscard = Val(InputBox(message, tishizhi, fangshi, 300, 100))
+            If thiscard < 1 Or thiscard > 4 Then
+                bianhao.Focus()
+                Exit Sub
+            End If
             ' Only code 4 (credit) records a customer, taken from ComboBox1; every other code
             ' leaves _creditCustomer empty.
             If thiscard = 4 Then
@@ -82,9 +86,9 @@ Partial Public Class SalesForm
             If TextBox1.Visible = True And TextBox1.Text <> "" Then
                 Try
                     If RadioButton2.Checked = True Then
-                        myoledbcommand.CommandText = "select jifen from huiyuanka where dianhua=?"
+                        myoledbcommand.CommandText = "select jifen,cardkey from huiyuanka where dianhua=?"
                     Else
-                        myoledbcommand.CommandText = "select jifen from huiyuanka where cardkey=?"
+                        myoledbcommand.CommandText = "select jifen,cardkey from huiyuanka where cardkey=?"
                     End If
                     myoledbcommand.Parameters.Clear()
                     myoledbcommand.Parameters.AddWithValue("?", TextBox1.Text)
@@ -93,6 +97,7 @@ Partial Public Class SalesForm
                     ' If no card row matches, Read returns False and reading column 0 throws, so
                     ' the Catch starts the balance at 0.
                     previouscard = myoledbdatareader1(0)
+                    card_num = myoledbdatareader1(1)
                     myoledbdatareader1.Close()
                 Catch ex As Exception
                     previouscard = "0"
@@ -104,7 +109,8 @@ Partial Public Class SalesForm
                 yhfangshi = ""
                 fangshi = "积分卡"
                 ' The new balance is the sale amount plus the old points. For example, 300 +
-                ' 120.50 = 420.50. Both zongjifen and jifen are set to this same value below.
+                ' 120.50 = 420.50. jifen is set to it below, and the sale amount is added to
+                ' zongjifen.
                 jifen = CDec(Label7.Text) + CDec(previouscard)
                 Label23.Text = "总积分：" & FormatNumber(CDec(previouscard) + CDec(Label7.Text), 2)
                 pzongjifen = FormatNumber(CDec(previouscard) + CDec(Label7.Text), 2)
@@ -115,23 +121,23 @@ Partial Public Class SalesForm
                 myoledbcommand.Parameters.Clear()
                 myoledbcommand.Parameters.Add("?", OleDbType.Date).Value = Convert.ToDateTime(Now().ToString())
                 myoledbcommand.Parameters.AddWithValue("?", fangshi)
-                myoledbcommand.Parameters.AddWithValue("?", TextBox1.Text)
+                myoledbcommand.Parameters.AddWithValue("?", card_num)
                 myoledbcommand.Parameters.AddWithValue("?", Label7.Text)
                 myoledbcommand.Parameters.AddWithValue("?", If(nam, ""))
                 myoledbcommand.Parameters.AddWithValue("?", Label7.Text)
                 myoledbcommand.Parameters.AddWithValue("?", yhfangshi)
                 myoledbcommand.ExecuteNonQuery()
                 If RadioButton2.Checked = True Then
-                    myoledbcommand.CommandText = "update huiyuanka set zongjifen=?,jifen=? where dianhua=?"
+                    myoledbcommand.CommandText = "update huiyuanka set zongjifen=zongjifen+?,jifen=? where dianhua=?"
                     myoledbcommand.Parameters.Clear()
-                    myoledbcommand.Parameters.AddWithValue("?", jifen)
+                    myoledbcommand.Parameters.AddWithValue("?", CDec(Label7.Text))
                     myoledbcommand.Parameters.AddWithValue("?", jifen)
                     myoledbcommand.Parameters.AddWithValue("?", TextBox1.Text)
                     myoledbcommand.ExecuteNonQuery()
                 Else
-                    myoledbcommand.CommandText = "update huiyuanka set zongjifen=?,jifen=? where cardkey=?"
+                    myoledbcommand.CommandText = "update huiyuanka set zongjifen=zongjifen+?,jifen=? where cardkey=?"
                     myoledbcommand.Parameters.Clear()
-                    myoledbcommand.Parameters.AddWithValue("?", jifen)
+                    myoledbcommand.Parameters.AddWithValue("?", CDec(Label7.Text))
                     myoledbcommand.Parameters.AddWithValue("?", jifen)
                     myoledbcommand.Parameters.AddWithValue("?", TextBox1.Text)
                     myoledbcommand.ExecuteNonQuery()
@@ -212,9 +218,11 @@ Partial Public Class SalesForm
         message = "请输入打折比例 如：85 代表原价的85% 即85折，输入完成按回车键！ "
         tishizhi = "输入提示框！"
         xiabiao = ""
-        ' This is assigned to an Integer, so blank or non-numeric input throws, and a fraction
+        ' Blank or non-numeric input, Cancel included, keeps the discount as it was; a fraction
         ' such as 85.5 is rounded by CInt.
-        canshu = InputBox(message, tishizhi, xiabiao, 300, 100)
+        xiabiao = InputBox(message, tishizhi, xiabiao, 300, 100)
+        If Not IsNumeric(xiabiao) Then bianhao.Focus() : Exit Sub
+        canshu = xiabiao
         ' Label29 holds the discount percent until checkout clears it.
         Label29.Text = canshu
         bianhao.Focus()
@@ -266,14 +274,19 @@ Partial Public Class SalesForm
             nam = yonghu1.name()
             If TextBox1.Visible = True And TextBox1.Text <> "" Then
                 Try
-                    ' This lookup and the update below always match on cardkey and ignore
-                    ' RadioButton2, and no tier update follows.
-                    myoledbcommand.CommandText = "select jifen from huiyuanka where cardkey=?"
+                    ' The lookup follows RadioButton2 as Button1_Click does; the record and the
+                    ' update below use the card key it finds, and no tier update follows.
+                    If RadioButton2.Checked = True Then
+                        myoledbcommand.CommandText = "select jifen,cardkey from huiyuanka where dianhua=?"
+                    Else
+                        myoledbcommand.CommandText = "select jifen,cardkey from huiyuanka where cardkey=?"
+                    End If
                     myoledbcommand.Parameters.Clear()
                     myoledbcommand.Parameters.AddWithValue("?", TextBox1.Text)
                     myoledbdatareader1 = myoledbcommand.ExecuteReader()
                     myoledbdatareader1.Read()
                     previouscard = myoledbdatareader1(0)
+                    card_num = myoledbdatareader1(1)
                     myoledbdatareader1.Close()
                 Catch ex As Exception
                     previouscard = "0"
@@ -293,17 +306,17 @@ Partial Public Class SalesForm
                 ' typed Date instead.
                 myoledbcommand.Parameters.AddWithValue("?", CStr(Now()))
                 myoledbcommand.Parameters.AddWithValue("?", fangshi)
-                myoledbcommand.Parameters.AddWithValue("?", TextBox1.Text)
+                myoledbcommand.Parameters.AddWithValue("?", card_num)
                 myoledbcommand.Parameters.AddWithValue("?", Label7.Text)
                 myoledbcommand.Parameters.AddWithValue("?", If(nam, ""))
                 myoledbcommand.Parameters.AddWithValue("?", Label7.Text)
                 myoledbcommand.Parameters.AddWithValue("?", yhfangshi)
                 myoledbcommand.ExecuteNonQuery()
-                myoledbcommand.CommandText = "update huiyuanka set zongjifen=?,jifen=? where cardkey=?"
+                myoledbcommand.CommandText = "update huiyuanka set zongjifen=zongjifen+?,jifen=? where cardkey=?"
                 myoledbcommand.Parameters.Clear()
+                myoledbcommand.Parameters.AddWithValue("?", CDec(Label7.Text))
                 myoledbcommand.Parameters.AddWithValue("?", jifen)
-                myoledbcommand.Parameters.AddWithValue("?", jifen)
-                myoledbcommand.Parameters.AddWithValue("?", TextBox1.Text)
+                myoledbcommand.Parameters.AddWithValue("?", card_num)
                 myoledbcommand.ExecuteNonQuery()
             End If
             myoledbconnection.Close()

@@ -39,6 +39,7 @@ Partial Public Class SalesForm
             ' barcode.
             If shou = 0 Then
                 MessageBox.Show("请选择正确条码")
+                sqlconnection1.Close()
                 Exit Sub
             End If
 
@@ -107,15 +108,13 @@ Partial Public Class SalesForm
 
 
 
-                ' danj is an Integer, so the charged price is a whole number even though danjia
-                ' shows one decimal. With 12.6, danjia shows 12.6 and danj becomes 13.
-                ' Convert.ToInt32 and CInt round halves to even, so 12.5 becomes 12.
-                Dim danj As Integer
+                ' danj is the charged price, the one danjia shows, to one decimal: 12.6 stays 12.6.
+                Dim danj As Decimal
                 If danjia.Text = "" Then
                     danjia.Text = Math.Round(_unitPrice, 1)
-                    danj = Convert.ToInt32(_unitPrice)
+                    danj = Math.Round(_unitPrice, 1)
                 Else
-                    danj = CInt(CType(Math.Round(CType(danjia.Text, Decimal), 1), String))
+                    danj = Math.Round(CType(danjia.Text, Decimal), 1)
                 End If
 
                 Dim sh1 As String
@@ -125,27 +124,27 @@ Partial Public Class SalesForm
                 If Trim(sh1) = "是" Then
                     If Trim(Label17.Text) = "白金卡" Then
                         danjia.Text = Math.Round(_unitPrice * 80 / 100, 1)
-                        danj = Convert.ToInt32(Math.Round(_unitPrice * 80 / 100, 1))
+                        danj = Math.Round(_unitPrice * 80 / 100, 1)
                     ElseIf Trim(Label17.Text) = "金卡" Then
                         danjia.Text = Math.Round(_unitPrice * 85 / 100, 1)
-                        danj = Convert.ToInt32(Math.Round(_unitPrice * 85 / 100, 1))
+                        danj = Math.Round(_unitPrice * 85 / 100, 1)
                     ElseIf Trim(Label17.Text) = "银卡" Then
                         danjia.Text = Math.Round(_unitPrice * 90 / 100, 1)
-                        danj = Convert.ToInt32(Math.Round(_unitPrice * 90 / 100, 1))
+                        danj = Math.Round(_unitPrice * 90 / 100, 1)
                     ElseIf Trim(Label17.Text) = "普通卡" Then
                         danjia.Text = Math.Round(_unitPrice * 95 / 100, 1)
-                        danj = Convert.ToInt32(Math.Round(_unitPrice * 95 / 100, 1))
+                        danj = Math.Round(_unitPrice * 95 / 100, 1)
                     End If
                 End If
                 ' A manual percentage in Label29 runs last and overrides both the typed price and
-                ' the card price. With 37 at 90 it gives 33.3, but danj is 33.
+                ' the card price. With 37 at 90 it gives 33.3.
                 If Not Label29.Text = "" Then
                     danjia.Text = Math.Round(_unitPrice * CInt(Label29.Text) / 100, 2)
-                    danj = Convert.ToInt32(Math.Round(_unitPrice * CInt(Label29.Text) / 100, 2))
+                    danj = Math.Round(_unitPrice * CInt(Label29.Text) / 100, 2)
                 End If
 
                 Dim danxsou As String
-                ' Line total at the whole-number price. With danj 13 and quantity 2.5 it is 32.5.
+                ' Line total at the charged price. With danj 13 and quantity 2.5 it is 32.5.
                 danxsou = Math.Round(danj * CDec(shuliang.Text), 1)
 
 
@@ -279,6 +278,7 @@ Partial Public Class SalesForm
                     bianhao.Focus()
                 Catch error2 As Exception
                     MessageBox.Show(error2.ToString)
+                    sqlconnection1.Close()
                     Exit Sub
                 End Try
                 ' Clears the manual discount and price and sets quantity back to 1 for the next
@@ -300,7 +300,7 @@ Partial Public Class SalesForm
                 kumoney = 0
                 kudan = 0
                 MessageBox.Show("此商品数据有错误！")
-
+                sqlconnection1.Close()
                 Exit Sub
             End Try
 
@@ -329,16 +329,17 @@ Partial Public Class SalesForm
 
 
     ''' <summary>
-    ''' Manual sale price. dj is an Integer, so 12.6 becomes 13, and text that does not convert to a
-    ''' number throws.
+    ''' Manual sale price, as typed. Cancel, a blank or text that is not a number keeps the price
+    ''' box as it was.
     ''' </summary>
     Private Sub MenuItem4_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MenuItem4.Click
-        Dim dj As Integer
+        Dim dj As String
         Dim zhi As String
         Dim shus As String
         shus = "输入实际销售价格后按回车键，然后收入编号按回车键"
         zhi = "输入提示框！"
         dj = InputBox(shus, zhi, "", 300, 100)
+        If Not IsNumeric(dj) Then Me.bianhao.Focus() : Exit Sub
         Me.danjia.Text = dj
         Me.bianhao.Focus()
     End Sub

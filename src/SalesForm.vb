@@ -67,6 +67,11 @@ Partial Public Class SalesForm
                     Dim exisstore As Integer
                     exisstore = dr(0)
                     dr.Close()
+                    If exisstore = 0 Then
+                        MessageBox.Show("请选择正确条码")
+                        excon.Close()
+                        Exit Sub
+                    End If
                     Dim daapter As New OleDbDataAdapter
                     daapter.SelectCommand = New OleDbCommand
                     daapter.SelectCommand.Connection = excon
@@ -124,33 +129,30 @@ Partial Public Class SalesForm
                         linshidj = _unitPrice
                         Dim xiaodanwei As String
                         xiaodanwei = danwei
-                        Dim cd As Integer
-                        ' The price is rounded to one place and then to a whole number with
-                        ' banker's rounding: "12.36" gives 12.4, then 12, and "12.5" gives 12. An
-                        ' empty or non-numeric price throws here, and the inner handler shows the
-                        ' data error.
-                        cd = CInt(CStr(Math.Round(CDec(danjia.Text), 1)))
+                        Dim cd As Decimal
+                        ' The price is rounded to one place: "12.36" gives 12.4. An empty or
+                        ' non-numeric price throws here, and the inner handler shows the data error.
+                        cd = Math.Round(CDec(danjia.Text), 1)
 
                         Dim Radiobutton4 As String
                         Radiobutton4 = ma.jibie
 
                         ' A discount applies only when jibie is "是" and the card label is one of
-                        ' the four below. Otherwise cd stays the integer typed price.
+                        ' the four below. Otherwise cd stays the typed price.
                         If Trim(Radiobutton4) = "是" Then '判断vip打折
                             If Trim(Label17.Text) = "白金卡" Then
                                 danjia.Text = Math.Round(_unitPrice * 80 / 100, 1)
-                                cd = Convert.ToInt32(Math.Round(_unitPrice * 80 / 100, 1))
+                                cd = Math.Round(_unitPrice * 80 / 100, 1)
                             ElseIf Trim(Label17.Text) = "金卡" Then
                                 danjia.Text = Math.Round(_unitPrice * 85 / 100, 1)
-                                cd = Convert.ToInt32(Math.Round(_unitPrice * 85 / 100, 1))
+                                cd = Math.Round(_unitPrice * 85 / 100, 1)
                             ElseIf Trim(Label17.Text) = "银卡" Then
                                 danjia.Text = Math.Round(_unitPrice * 90 / 100, 1)
-                                cd = Convert.ToInt32(Math.Round(_unitPrice * 90 / 100, 1))
+                                cd = Math.Round(_unitPrice * 90 / 100, 1)
                             ElseIf Trim(Label17.Text) = "普通卡" Then
-                                ' The shown price keeps one decimal while cd is whole: 25 × 95%
-                                ' shows 23.8, but cd is 24, and 24 is what gets recorded.
+                                ' 25 × 95% shows 23.8, and 23.8 is what gets recorded.
                                 danjia.Text = Math.Round(_unitPrice * 95 / 100, 1)
-                                cd = Convert.ToInt32(Math.Round(_unitPrice * 95 / 100, 1))
+                                cd = Math.Round(_unitPrice * 95 / 100, 1)
                             End If
                         End If
                         Dim xjin As String
@@ -329,6 +331,7 @@ Partial Public Class SalesForm
                         kumoney = 0.0
                         kudan = 0.0
                         MessageBox.Show("此商品数据有错误！")
+                        excon.Close()
                         Exit Sub
                     End Try
                     '-------------------------------------------------
@@ -494,6 +497,7 @@ Partial Public Class SalesForm
                             kumoney = 0.0
                             kudan = 0.0
                             MessageBox.Show("此商品数据有错误！")
+                            excon.Close()
                             Exit Sub
                         End Try
 

@@ -96,8 +96,8 @@ Public Class SalesFormTests
         Assert.Equal({"900", "银卡"}, {form.Label24.Text, form.Label17.Text})
         Dim shown = Sell("6902", "1", "07")
         Assert.Equal({"请输入销售员编号连续按回车键结账", "库存数量还剩：2"}, shown)
-        Assert.Equal({"11|11|1|07"}, h.Rows("select danjia,yingshou,youhui,yingyeyuan from xiaoshou"))
-        Assert.Equal("1", form.Label19.Text)
+        Assert.Equal({"10.8|10.8|1.2|07"}, h.Rows("select danjia,yingshou,youhui,yingyeyuan from xiaoshou"))
+        Assert.Equal("1.2", form.Label19.Text)
     End Sub
 
     <Fact>
@@ -118,23 +118,26 @@ Public Class SalesFormTests
         Open()
         Assert.Equal({"请输入打折比例 如：85 代表原价的85% 即85折，输入完成按回车键！ "}, Harness.Answer(Sub() form.MenuItem5.PerformClick(), "90"))
         Assert.Equal("90", form.Label29.Text)
+        Harness.Answer(Sub() form.MenuItem5.PerformClick())
+        Assert.Equal("90", form.Label29.Text)
         form.bianhao.Text = "690"
         Harness.Answer(Sub() Harness.Press(form.bianhao))
         form.shuliang.Text = "2.5"
         Dim click = GetType(DataGridView).GetMethod("OnCellDoubleClick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance)
         Assert.Empty(Harness.Answer(Sub() click.Invoke(form.DataGridView2, {New DataGridViewCellEventArgs(0, 0)})))
-        Assert.Equal({"6901|2.5|22|55"}, h.Rows("select haoma,shuliang,danjia,yingshou from xiaoshou"))
+        Assert.Equal({"6901|2.5|22.5|56.2"}, h.Rows("select haoma,shuliang,danjia,yingshou from xiaoshou"))
         Assert.Equal({"7.5"}, h.Rows("select shuliang from kucun where tiaoma='6901'"))
-        Assert.Equal({"55.0", "7.5", ""}, {form.Label7.Text, form.Label19.Text, form.Label29.Text})
+        Assert.Equal({"56.2", "6.25", ""}, {form.Label7.Text, form.Label19.Text, form.Label29.Text})
     End Sub
 
     <Fact>
     Public Sub ManualPriceIsKeptForTheNextScan()
         Open()
-        Harness.Answer(Sub() form.MenuItem4.PerformClick(), "18")
-        Assert.Equal("18", form.danjia.Text)
+        Harness.Answer(Sub() form.MenuItem4.PerformClick(), "18.5")
+        Harness.Answer(Sub() form.MenuItem4.PerformClick())
+        Assert.Equal("18.5", form.danjia.Text)
         Sell("6901", "1")
-        Assert.Equal({"18"}, h.Rows("select danjia from xiaoshou"))
+        Assert.Equal({"18.5"}, h.Rows("select danjia from xiaoshou"))
     End Sub
 
     <Fact>
@@ -153,29 +156,45 @@ Public Class SalesFormTests
     End Sub
 
     <Fact>
-    Public Sub CheckoutCodeZeroPrintsNothing()
+    Public Sub CheckoutCodeZeroOrCancelLeavesTheSaleOpenAndWritesNothing()
         Open()
+        form.TextBox1.Text = "8001"
+        Harness.Press(form.TextBox1)
         Sell("6901", "1")
         Harness.Answer(Sub() form.Button1.PerformClick(), "0")
+        Harness.Answer(Sub() form.Button1.PerformClick())
         Assert.Empty(receipts)
-        Assert.Equal("25", form.Label7.Text)
+        Assert.Empty(h.Rows("select cardkey from xiaofei"))
+        Assert.Equal({"900"}, h.Rows("select jifen from huiyuanka"))
+        Assert.Equal("22.5", form.Label7.Text)
+    End Sub
+
+    <Fact>
+    Public Sub QuantityForABarcodeNotInStockRecordsNothing()
+        Open()
+        form.bianhao.Text = "6901"
+        Harness.Press(form.bianhao)
+        form.bianhao.Text = "9999"
+        Assert.Equal({"请选择正确条码"}, Harness.Answer(Sub() Harness.Press(form.shuliang)))
+        Assert.Empty(h.Rows("select haoma from xiaoshou"))
+        Assert.Equal("0", form.Label7.Text)
     End Sub
 
     <Fact>
     Public Sub CardCheckoutAddsPointsAndUpgradesTheTier()
-        h.Exec("update huiyuanka set yhfangshi='普通卡'")
+        h.Exec("update huiyuanka set yhfangshi='普通卡',zongjifen=1200")
         Open()
         form.TextBox1.Text = "8001"
         Harness.Press(form.TextBox1)
         Sell("6902", "3")
         Harness.Answer(Sub() form.Button1.PerformClick(), "2")
-        Assert.Equal({"933|933|普通卡"}, h.Rows("select jifen,zongjifen,yhfangshi from huiyuanka"))
+        Assert.Equal({"934.2|1234.2|普通卡"}, h.Rows("select jifen,zongjifen,yhfangshi from huiyuanka"))
         Sell("6901", "4")
         form.TextBox1.Text = "8001"
         Harness.Answer(Sub() form.Button1.PerformClick(), "4")
-        Assert.Equal({"1033|1033|银卡"}, h.Rows("select jifen,zongjifen,yhfangshi from huiyuanka"))
-        Assert.Equal({"积分卡|8001|33", "积分卡|8001|100"}, h.Rows("select fangshi,cardkey,[money] from xiaofei"))
-        Assert.Equal({"33", "100"}, {Field("yinhang"), Field("guazhang")})
+        Assert.Equal({"1034.2|1334.2|银卡"}, h.Rows("select jifen,zongjifen,yhfangshi from huiyuanka"))
+        Assert.Equal({"积分卡|8001|34.2", "积分卡|8001|100"}, h.Rows("select fangshi,cardkey,[money] from xiaofei"))
+        Assert.Equal({"34.2", "100"}, {Field("yinhang"), Field("guazhang")})
     End Sub
 
     <Fact>
@@ -189,11 +208,15 @@ Public Class SalesFormTests
     End Sub
 
     <Fact>
-    Public Sub QuickCashCheckoutAndDailySummary()
+    Public Sub QuickCashCheckoutByPhoneAndDailySummary()
         Open()
         Sell("6901", "1")
+        form.RadioButton2.Checked = True
+        form.TextBox1.Text = "13800000001"
         Assert.Empty(Harness.Answer(Sub() form.MenuItem2.PerformClick()))
         Assert.Equal({"25/0"}, receipts)
+        Assert.Equal({"925|925"}, h.Rows("select jifen,zongjifen from huiyuanka"))
+        Assert.Equal({"8001|25"}, h.Rows("select cardkey,[money] from xiaofei"))
         Dim printed As Integer
         AddHandler form.PrintDocument1.PrintPage, Sub() printed += 1
         form.MenuItem6.PerformClick()
