@@ -26,8 +26,8 @@ Public Class TransferQueryForm
         pCommand1.Connection = myConnection
         pAdapter1.SelectCommand = pCommand1
         Dim myDataSet As New DataSet
-        pCommand1.Parameters.Add("@day", SqlDbType.SmallDateTime).Value = dayy
-        pCommand1.Parameters.Add("@jd", SqlDbType.SmallDateTime).Value = jdd
+        pCommand1.Parameters.Add("@day", SqlDbType.DateTime).Value = dayy
+        pCommand1.Parameters.Add("@jd", SqlDbType.DateTime).Value = jdd
         ' Style 20 shows the time as yyyy-mm-dd hh:mi:ss and style 1 puts commas in the money
         ' figures. All these columns come back as text.
         pCommand1.CommandText = "select CONVERT(varchar(50),shijian,20) AS 时间,bianhao as 编号,CONVERT(varchar(50),shuliang,1) as 数量,CONVERT(varchar(50),money,1) as 金额,leixing as 类型,cangku as 仓库,duifangcangku as 对方仓库 from tiaohuo where shijian>=@day and shijian<=@jd"

@@ -6,7 +6,7 @@ Public Class jiagetiaozheng
         Dim na As String = ZC.name
         ' Only the sa login may change the purchase price; spaces around the name are ignored.
         If Trim(na) <> "sa" Then Exit Sub
-        If TextBox3.Text = "" Then Exit Sub
+        If Not IsNumeric(TextBox3.Text) Then Exit Sub
         Dim jjj, strjj As String
         jjj = ZC.str()
         ' ZC.str() must end with a separator, since the catalog clause is appended to it directly.
@@ -26,7 +26,7 @@ Public Class jiagetiaozheng
 
 
     Private Sub Button2_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button2.Click
-        If TextBox4.Text = "" Then Exit Sub
+        If Not IsNumeric(TextBox4.Text) Then Exit Sub
         Dim jjj, strjj As String
         Dim ZC As New ConnectionInfo
         jjj = ZC.str()

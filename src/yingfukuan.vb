@@ -18,6 +18,7 @@ Public Class yingfukuan
     Dim cmc As New SqlDataAdapter
 
     Private Sub Button1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button1.Click
+        If Not IsNumeric(TextBox4.Text) Then Exit Sub
         Dim str As New ConnectionInfo
         ' Payables live in the SQL Server catalog fuzhuang, which Load and Button4 read too.
         Dim strC As String = str.str & "initial catalog = fuzhuang"
@@ -69,9 +70,8 @@ Public Class yingfukuan
             CmdS.SelectCommand.CommandText = "select sum(money) from yingfu where danwei=@danwei"
             reader = CmdS.SelectCommand.ExecuteReader()
             reader.Read()
-            ' sum returns NULL when no row matches, and converting that to Decimal throws into the
-            ' Catch below.
-            sr = reader(0)
+            ' sum returns NULL when no row matches, which leaves the total at 0.
+            If Not IsDBNull(reader(0)) Then sr = reader(0)
             reader.Close()
             Label5.Text = FormatNumber(sr, 2) & " 元"
             cn.Close()
@@ -117,8 +117,8 @@ Public Class yingfukuan
             CmdS.SelectCommand.CommandText = "select sum(money) from yingfu"
             reader = CmdS.SelectCommand.ExecuteReader()
             reader.Read()
-            ' An empty table gives NULL here and the same exception path.
-            sr = reader(0)
+            ' An empty table gives NULL here and the same total of 0.
+            If Not IsDBNull(reader(0)) Then sr = reader(0)
             reader.Close()
             Label5.Text = FormatNumber(sr, 2) & " 元"
             cn.Close()
@@ -150,6 +150,7 @@ Public Class yingfukuan
     End Sub
 
     Private Sub Button6_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button6.Click
+        If Not IsNumeric(TextBox4.Text) Then Exit Sub
         Dim str As New ConnectionInfo
         Dim strC As String = str.str & "initial catalog = fuzhuang"
         Dim CN As New SqlConnection(strC)

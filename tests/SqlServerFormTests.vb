@@ -19,6 +19,11 @@ Public Class SqlServerFormTests
         Assert.Empty(Harness.Answer(Sub() form.Button1.PerformClick()))
         Assert.Equal({"15|25"}, h.Rows("select danjia,shoujia from kucun", "fuzhuang.db"))
         h.Setting("name", "sa")
+        form.TextBox3.Text = "abc"
+        form.TextBox4.Text = "abc"
+        Assert.Empty(Harness.Answer(Sub() form.Button1.PerformClick()))
+        Assert.Empty(Harness.Answer(Sub() form.Button2.PerformClick()))
+        form.TextBox3.Text = "12.5"
         Assert.Equal({"修改成功!"}, Harness.Answer(Sub() form.Button1.PerformClick()))
         form.TextBox4.Text = "30"
         Assert.Equal({"修改成功!"}, Harness.Answer(Sub() form.Button2.PerformClick()))
@@ -36,6 +41,9 @@ Public Class SqlServerFormTests
         Harness.Answer(Sub() form.Button4.PerformClick())
         Assert.Equal({"2026-12-01 10:00:00|钢厂|1,234.50", "2026-12-03 10:00:00|钢厂|100.00"}, Harness.Cells(form.DataGrid1.DataSource))
         Assert.Equal("1,334.50 元", form.Label5.Text)
+        form.TextBox4.Text = "abc"
+        Assert.Empty(Harness.Answer(Sub() form.Button6.PerformClick()))
+        Assert.Empty(Harness.Answer(Sub() form.Button1.PerformClick()))
         form.TextBox4.Text = "500"
         Assert.Equal({"修改完成!"}, Harness.Answer(Sub() form.Button6.PerformClick()))
         form.TextBox4.Text = "300"
@@ -48,9 +56,10 @@ Public Class SqlServerFormTests
     End Sub
 
     <Fact>
-    Public Sub EmptyPayablesShowTheNullTotalError()
-        Dim shown = Harness.Answer(Sub() h.Open(Of yingfukuan)())
-        Assert.StartsWith("System.InvalidCastException", Assert.Single(shown))
+    Public Sub EmptyPayablesShowAZeroTotal()
+        Dim form As yingfukuan = Nothing
+        Assert.Empty(Harness.Answer(Sub() form = h.Open(Of yingfukuan)()))
+        Assert.Equal("0.00 元", form.Label5.Text)
     End Sub
 
     <Fact>
