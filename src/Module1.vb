@@ -2,9 +2,9 @@ Module Module1
     ' SalesForm leaves the scanned barcode text here for the shangpin dialog.
     Public sptiaoma, spbianhao As String
 
-    Const GENERIC_READ = &H80000000
-    Const GENERIC_WRITE = &H40000000
-    Const OPEN_EXISTING = 3
+    Friend Const GENERIC_READ = &H80000000
+    Friend Const GENERIC_WRITE = &H40000000
+    Friend Const OPEN_EXISTING = 3
     Declare Function CreateFile Lib "kernel32" Alias "CreateFileA" _
        (ByVal lpFileName As String, _
        ByVal dwDesiredAccess As Integer, ByVal dwShareMode As Integer, _

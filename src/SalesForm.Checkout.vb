@@ -36,36 +36,30 @@ Partial Public Class SalesForm
             Dim dayin As String
             Dim myoledbdatareader As OleDbDataReader
             Dim myoledbdatareader1 As OleDbDataReader
-            Dim thiscard As Integer
-            Dim previouscard As String
+            Dim fukuanfangshi As Integer
+            Dim yuanjifen As String
             Dim fangshi, tishizhi, message, yhfangshi As String
-            Dim mr As ConnectionInfo
             Dim jifen As String
-            Dim card_num, cardjinei As String
-            Dim today As DateTime
+            Dim card_num As String
             Dim nam As String
             Dim nam1 As String
             message = "请输入付款方式数字代码后按回车键   1 现金；  2 银行卡；  3 现金卡； 4 （欠款）挂账； 0 退出"
             tishizhi = "输入提示框！"
             fangshi = "1"
-            Dim hyk As New ConnectionInfo()
-            Dim nam2 As String
-            nam2 = hyk.fangshi()
             ' A blank or non-numeric entry, Cancel included, reads as 0; 0 (退出) or any code
             ' outside 1 to 4 leaves the sale open before anything is written.
-            thiscard = Val(InputBox(message, tishizhi, fangshi, 300, 100))
-            If thiscard < 1 Or thiscard > 4 Then
+            fukuanfangshi = Val(InputBox(message, tishizhi, fangshi, 300, 100))
+            If fukuanfangshi < 1 Or fukuanfangshi > 4 Then
                 bianhao.Focus()
                 Exit Sub
             End If
             ' Only code 4 (credit) records a customer, taken from ComboBox1; every other code
             ' leaves _creditCustomer empty.
-            If thiscard = 4 Then
+            If fukuanfangshi = 4 Then
                 _creditCustomer = ComboBox1.Text
             End If
             ppshishou = Label7.Text
             ppzhaoling = ""
-            mr = New ConnectionInfo()
             myoledbconnection = New OleDbConnection("Provider=Microsoft.Jet.OLEDB.4.0;Data Source=d:\Data\zyjxc.mdb")
             myoledbconnection.Open()
             myoledbcommand = New OleDbCommand
@@ -96,24 +90,22 @@ Partial Public Class SalesForm
                     myoledbdatareader1.Read()
                     ' If no card row matches, Read returns False and reading column 0 throws, so
                     ' the Catch starts the balance at 0.
-                    previouscard = myoledbdatareader1(0)
+                    yuanjifen = myoledbdatareader1(0)
                     card_num = myoledbdatareader1(1)
                     myoledbdatareader1.Close()
                 Catch ex As Exception
-                    previouscard = "0"
+                    yuanjifen = "0"
                     myoledbdatareader1.Close()
                 End Try
-                Label24.Text = previouscard
-                cardjinei = ""
-                today = Now
+                Label24.Text = yuanjifen
                 yhfangshi = ""
                 fangshi = "积分卡"
                 ' The new balance is the sale amount plus the old points. For example, 300 +
                 ' 120.50 = 420.50. jifen is set to it below, and the sale amount is added to
                 ' zongjifen.
-                jifen = CDec(Label7.Text) + CDec(previouscard)
-                Label23.Text = "总积分：" & FormatNumber(CDec(previouscard) + CDec(Label7.Text), 2)
-                pzongjifen = FormatNumber(CDec(previouscard) + CDec(Label7.Text), 2)
+                jifen = CDec(Label7.Text) + CDec(yuanjifen)
+                Label23.Text = "总积分：" & FormatNumber(CDec(yuanjifen) + CDec(Label7.Text), 2)
+                pzongjifen = FormatNumber(CDec(yuanjifen) + CDec(Label7.Text), 2)
                 ' OleDb binds "?" parameters by position, not by name, so the seven values below
                 ' must stay in this column order; xiangmu is fixed at '0', zhiban gets the cashier
                 ' name and the nam column gets yhfangshi.
@@ -151,7 +143,7 @@ Partial Public Class SalesForm
                     ' The tier uses integers that CInt rounds one by one, so it can differ from
                     ' the decimal total. For example, 120.5 + 300 gives 420, while jifen stores
                     ' 420.5.
-                    bijiao = CInt(previouscard) + CInt(Label7.Text)
+                    bijiao = CInt(yuanjifen) + CInt(Label7.Text)
                     Dim zhekou As CardTierCalculator = New CardTierCalculator()
                     zhekouleixing = zhekou.leixing(bijiao)
                     If RadioButton2.Checked = True Then
@@ -181,7 +173,7 @@ Partial Public Class SalesForm
             Label17.Text = ""
             Label29.Text = ""
             danjia.Text = ""
-            Me.dayin(thiscard)
+            Me.dayin(fukuanfangshi)
         End If
     End Sub
     Private Sub danjia_GotFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles danjia.GotFocus
@@ -212,7 +204,7 @@ Partial Public Class SalesForm
         e.Graphics.DrawString("优惠：" & _discount, printfont13, Brushes.Black, 50, 210)
         e.Graphics.DrawString("现金卡：" & chuzhi, printfont13, Brushes.Black, 50, 238)
     End Sub
-    Private Sub MenuItem1_Click_1(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MenuItem5.Click
+    Private Sub MenuItem5_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MenuItem5.Click
         Dim tishizhi, message, xiabiao As String
         Dim canshu As Integer
         message = "请输入打折比例 如：85 代表原价的85% 即85折，输入完成按回车键！ "
@@ -238,26 +230,23 @@ Partial Public Class SalesForm
             Dim dayin As String
             Dim myoledbdatareader As OleDbDataReader
             Dim myoledbdatareader1 As OleDbDataReader
-            Dim thiscard As Integer
-            Dim previouscard As String
+            Dim fukuanfangshi As Integer
+            Dim yuanjifen As String
             Dim fangshi, tishizhi, message, yhfangshi As String
-            Dim mr As ConnectionInfo
             Dim jifen As String
-            Dim card_num, cardjinei As String
-            Dim today As DateTime
+            Dim card_num As String
             Dim nam As String
             message = "请输入付款方式数字代码后按回车键   1 现金；  2 银行卡；  3 现金卡； 4 挂账； 0 退出"
             tishizhi = "输入提示框！"
             fangshi = "1"
             ' The payment code is always 1 here, so this handler always records a cash sale and
             ' never asks for a customer.
-            thiscard = 1
-            If thiscard = 4 Then
+            fukuanfangshi = 1
+            If fukuanfangshi = 4 Then
                 _creditCustomer = InputBox("请输入客户名称", tishizhi, "", 300, 100)
             End If
             ppshishou = Label7.Text
             ppzhaoling = ""
-            mr = New ConnectionInfo()
             myoledbconnection = New OleDbConnection("Provider=Microsoft.Jet.OLEDB.4.0;Data Source=d:\Data\zyjxc.mdb")
             myoledbconnection.Open()
             myoledbcommand = New OleDbCommand
@@ -285,21 +274,19 @@ Partial Public Class SalesForm
                     myoledbcommand.Parameters.AddWithValue("?", TextBox1.Text)
                     myoledbdatareader1 = myoledbcommand.ExecuteReader()
                     myoledbdatareader1.Read()
-                    previouscard = myoledbdatareader1(0)
+                    yuanjifen = myoledbdatareader1(0)
                     card_num = myoledbdatareader1(1)
                     myoledbdatareader1.Close()
                 Catch ex As Exception
-                    previouscard = "0"
+                    yuanjifen = "0"
                     myoledbdatareader1.Close()
                 End Try
-                Label24.Text = previouscard
-                cardjinei = ""
-                today = Now
+                Label24.Text = yuanjifen
                 yhfangshi = ""
                 fangshi = "积分卡"
-                jifen = CDec(Label7.Text) + CDec(previouscard)
-                Label23.Text = "总积分：" & FormatNumber(CDec(previouscard) + CDec(Label7.Text), 2)
-                pzongjifen = FormatNumber(CDec(previouscard) + CDec(Label7.Text), 2)
+                jifen = CDec(Label7.Text) + CDec(yuanjifen)
+                Label23.Text = "总积分：" & FormatNumber(CDec(yuanjifen) + CDec(Label7.Text), 2)
+                pzongjifen = FormatNumber(CDec(yuanjifen) + CDec(Label7.Text), 2)
                 myoledbcommand.CommandText = "insert into xiaofei(shijian,fangshi,cardkey,xiangmu,[money],zhiban,jifen,nam)values(?,?,?,'0',?,?,?,?)"
                 myoledbcommand.Parameters.Clear()
                 ' The time is bound as text, so Jet must parse it as a date; Button1_Click binds a
@@ -324,7 +311,7 @@ Partial Public Class SalesForm
 
             myoledbconnection.Close()
             myoledbconnection.Dispose()
-            Me.dayin(thiscard)
+            Me.dayin(fukuanfangshi)
         End If
     End Sub
     Private Sub TextBox1_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles TextBox1.KeyPress
@@ -338,7 +325,7 @@ Partial Public Class SalesForm
                 Dim myoledbcommand As OleDbCommand
                 Dim myoledbdatareader As OleDbDataReader
                 Dim nam As String
-                Dim thiscard, thiscard1 As String
+                Dim zongjifen, yhfangshi As String
                 mr = New ConnectionInfo()
                 myoledbconnection = New OleDbConnection("Provider=Microsoft.Jet.OLEDB.4.0;Data Source=d:\Data\zyjxc.mdb")
                 myoledbconnection.Open()
@@ -355,12 +342,12 @@ Partial Public Class SalesForm
                 ' If several rows match, such as a shared phone number, the last row read wins. If
                 ' none match, both labels end up empty.
                 While myoledbdatareader.Read()
-                    thiscard = myoledbdatareader(0)
-                    thiscard1 = myoledbdatareader(1)
+                    zongjifen = myoledbdatareader(0)
+                    yhfangshi = myoledbdatareader(1)
                 End While
                 myoledbdatareader.Close()
-                Label24.Text = thiscard
-                Label17.Text = thiscard1
+                Label24.Text = zongjifen
+                Label17.Text = yhfangshi
                 myoledbconnection.Close()
                 myoledbconnection.Dispose()
                 bianhao.Focus()
@@ -373,16 +360,14 @@ Partial Public Class SalesForm
 
     Private Sub MenuItem3_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MenuItem3.Click
         Dim SysHandle As IntPtr ' 文件句柄
-        ' The call uses GENERIC_READ | GENERIC_WRITE, no sharing and OPEN_EXISTING, so it fails
-        ' while another process holds LPT1.
-        SysHandle = CreateFile("LPT1", &HC0000000, 0, 0, 3, 0, 0)
+        ' The port is opened without sharing, so this fails while another process holds LPT1.
+        SysHandle = CreateFile("LPT1", GENERIC_READ Or GENERIC_WRITE, 0, 0, OPEN_EXISTING, 0, 0)
         ' -1 is INVALID_HANDLE_VALUE, returned when the port cannot be opened.
         If SysHandle.ToInt32 = -1 Then
             MsgBox("没有连接打印机或者打印机端口不是LPT1")
             Exit Sub
         End If
         Dim Fs As New IO.FileStream(SysHandle, IO.FileAccess.ReadWrite)
-        Dim wr As New IO.StreamReader(Fs)
         Dim myr As New IO.StreamWriter(Fs, Encoding.Default)
         With myr
             ' The five control characters go out as one string through the default ANSI encoding.

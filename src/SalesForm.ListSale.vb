@@ -30,11 +30,11 @@ Partial Public Class SalesForm
             myCommand.Parameters.Add("@cangr", SqlDbType.NVarChar).Value = Label1.Text
             myCommand.CommandText = "select count(bianhao) from kucun where tiaoma=?"
             SetParameters(myCommand, xh)
-            Dim myreader5 As System.Data.OleDb.OleDbDataReader
-            myreader5 = myCommand.ExecuteReader
-            myreader5.Read()
-            shou = myreader5.Item(0)
-            myreader5.Close()
+            Dim countreader As System.Data.OleDb.OleDbDataReader
+            countreader = myCommand.ExecuteReader
+            countreader.Read()
+            shou = countreader.Item(0)
+            countreader.Close()
             ' Stops before any price is read or any row is written when no kucun row has this
             ' barcode.
             If shou = 0 Then
@@ -51,14 +51,14 @@ Partial Public Class SalesForm
 
             myCommand.CommandText = "select dayin from ziliao"
             SetParameters(myCommand)
-            Dim mtyhr8 As System.Data.OleDb.OleDbDataReader
+            Dim dayinreader As System.Data.OleDb.OleDbDataReader
             Dim dayins As String
-            mtyhr8 = myCommand.ExecuteReader
-            If mtyhr8.Read Then
-                dayins = CType(mtyhr8.Item(0), String)
+            dayinreader = myCommand.ExecuteReader
+            If dayinreader.Read Then
+                dayins = dayinreader.Item(0)
 
             End If
-            mtyhr8.Close()
+            dayinreader.Close()
             count = count + 1
             Dim shou1 As Integer
             For shou1 = 0 To 1000
@@ -73,38 +73,38 @@ Partial Public Class SalesForm
                 myCommand.CommandText = "select shoujia,shuliang,xiangmu,money,danwei,danjia,leibie,guige,yanse,bianhao,pinpai from kucun where tiaoma=?"
             End If
             SetParameters(myCommand, xh)
-            Dim xm9 As String '项目名称
-            Dim sh As String
-            Dim kb As String
-            Dim gg1 As String
-            Dim sh2 As String
-            Dim djv As String
-            Dim huohao1 As String
-            Dim mtyhr1 As System.Data.OleDb.OleDbDataReader
+            Dim xiangmu As String '项目名称
+            Dim danwei As String
+            Dim spleibie As String
+            Dim guige As String
+            Dim yanse As String
+            Dim huohao As String
+            Dim pinpai As String
+            Dim pricereader As System.Data.OleDb.OleDbDataReader
             Try
-                mtyhr1 = myCommand.ExecuteReader
+                pricereader = myCommand.ExecuteReader
                 ' If several rows share the barcode, the last row read supplies every value.
-                While mtyhr1.Read
-                    Me._unitPrice = CType(mtyhr1.Item(0), Decimal)
-                    Me.kushu = CType(mtyhr1.Item(1), Decimal)
-                    xm9 = mtyhr1.Item(2)
-                    Me.kumoney = mtyhr1.Item(3)
-                    sh = mtyhr1.Item(4)
-                    Me.kudan = mtyhr1.Item(5)
-                    kb = mtyhr1.Item(6)
-                    gg1 = mtyhr1.Item(7)
-                    sh2 = mtyhr1.Item(8)
-                    djv = mtyhr1.Item(9)
-                    huohao1 = mtyhr1.Item(10)
+                While pricereader.Read
+                    Me._unitPrice = pricereader.Item(0)
+                    Me.kushu = pricereader.Item(1)
+                    xiangmu = pricereader.Item(2)
+                    Me.kumoney = pricereader.Item(3)
+                    danwei = pricereader.Item(4)
+                    Me.kudan = pricereader.Item(5)
+                    spleibie = pricereader.Item(6)
+                    guige = pricereader.Item(7)
+                    yanse = pricereader.Item(8)
+                    huohao = pricereader.Item(9)
+                    pinpai = pricereader.Item(10)
 
 
                 End While
-                mtyhr1.Close()
-                Label12.Text = xm9
-                leibie.Text = kb
-                Me.linshidj = CType(_unitPrice, Decimal)
-                Label4.Text = djv
-                Label3.Text = sh
+                pricereader.Close()
+                Label12.Text = xiangmu
+                leibie.Text = spleibie
+                Me.linshidj = _unitPrice
+                Label4.Text = huohao
+                Label3.Text = danwei
 
 
 
@@ -117,11 +117,11 @@ Partial Public Class SalesForm
                     danj = Math.Round(CType(danjia.Text, Decimal), 1)
                 End If
 
-                Dim sh1 As String
-                sh1 = zhucebiao.jibie
+                Dim jibie As String
+                jibie = zhucebiao.jibie
                 ' Card discounts apply only when jibie is 是, and they override a typed price. For
                 ' a 25.0 item, 白金卡 gives 20.0. An unknown card name leaves the price unchanged.
-                If Trim(sh1) = "是" Then
+                If Trim(jibie) = "是" Then
                     If Trim(Label17.Text) = "白金卡" Then
                         danjia.Text = Math.Round(_unitPrice * 80 / 100, 1)
                         danj = Math.Round(_unitPrice * 80 / 100, 1)
@@ -149,16 +149,12 @@ Partial Public Class SalesForm
 
 
                 jilushu = jilushu + 1
-                Dim bianhaos As String
-                bianhaos = bianhao.Text
-                Dim shij As String
-                shij = Now.ToString
                 Try
                     myCommand.Parameters.Add("@your", SqlDbType.NVarChar).Value = xh
                     myCommand.Parameters.Add("@cangr", SqlDbType.NVarChar).Value = Label1.Text
                     Dim youk As Decimal
                     Dim youm As Decimal
-                    Dim younianhu As Decimal
+                    Dim jinjia As Decimal
                     Dim kudc As Decimal
                     Dim gouhuos As Decimal
 
@@ -167,46 +163,42 @@ Partial Public Class SalesForm
                     yingsh = Math.Round(danj * CDec(shuliang.Text), 1)
                     ' Running total for the session. Label7 must already hold numeric text.
                     Label7.Text = Math.Round(danj * CDec(shuliang.Text) + CDec(Label7.Text), 1)
-                    Dim qiant As String
-                    qiant = zhucebiao.name
+                    Dim zhiban As String
+                    zhiban = zhucebiao.name
                     Me._counter = zhucebiao.tai
                     jilushu = jilushu + 1
 
                     Dim shouhuo As String
                     shouhuo = zhucebiao.shouhuo
-                    Dim xiao As String
-                    ' The salesperson is asked for only when shouhuo is yes. Otherwise xiao stays
-                    ' Nothing and is stored as an empty string.
+                    Dim yingyeyuan As String
+                    ' The salesperson is asked for only when shouhuo is yes. Otherwise yingyeyuan
+                    ' stays Nothing and is stored as an empty string.
                     If Trim(shouhuo) = "yes" Then
 
-                        xiao = InputBox("请输入销售员编号连续按回车键结账", "输入提示", "", 300, 100)
+                        yingyeyuan = InputBox("请输入销售员编号连续按回车键结账", "输入提示", "", 300, 100)
                     End If
                     Dim jianjia As String '代表你销售时的真实的价格，连在一起的
                     jianjia = danj
-                    Dim cangkunm1 As String
-                    cangkunm1 = sh2
-                    Dim guige1 As String
-                    guige1 = gg1
-                    Dim ziliao1 As String
-                    ziliao1 = "未打印"
-                    Dim danweis As String
-                    danweis = "01"
+                    Dim zhuangtai As String
+                    zhuangtai = "未打印"
+                    Dim fangshi As String
+                    fangshi = "01"
 
-                    Dim maoli As Decimal
+                    Dim youhui As Decimal
                     ' Discount given against the list price. List 25, sold 20, quantity 2 gives
                     ' 10.
-                    maoli = _unitPrice * CDec(shuliang.Text) - danj * CDec(shuliang.Text)
-                    maoli = Math.Round(maoli, 1)
-                    Dim jinjia As Decimal
-                    Dim yingyeyuan As Decimal
+                    youhui = _unitPrice * CDec(shuliang.Text) - danj * CDec(shuliang.Text)
+                    youhui = Math.Round(youhui, 1)
+                    Dim chengben As Decimal
+                    Dim maoli As Decimal
                     ' Margin over stock cost kudan: (danj - kudan) * quantity.
-                    yingyeyuan = danj * CDec(shuliang.Text) - kudan * CDec(shuliang.Text)
-                    jinjia = kudan * CDec(shuliang.Text)
+                    maoli = danj * CDec(shuliang.Text) - kudan * CDec(shuliang.Text)
+                    chengben = kudan * CDec(shuliang.Text)
                     ' OleDb binds ? placeholders by position only. Adding or moving a column means
                     ' changing the argument at the same position in the SetParameters call below.
                     ' The time is written as a Jet #date# literal, not as a parameter.
                     myCommand.CommandText = "insert into xiaoshou(shijian,xiangmu,haoma,shuliang,danjia,yingshou,[money],chengben,zhiban,zhuangtai,guige,cangku,leibie,danwei,youhui,qiantai,jinjia,maoli,yingyeyuan,yanse,kehu,fangshi,huohao,pinpai)values(#" & Convert.ToDateTime(Now.ToString) & "#,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?)"
-                    SetParameters(myCommand, xm9, xh, shuliang.Text, jianjia, danxsou, yingsh, CStr(jinjia), qiant, ziliao1, guige1, danweis, kb, sh, CStr(maoli), _counter, CStr(kudan), CStr(yingyeyuan), xiao, cangkunm1, danweis, danweis, djv, huohao1)
+                    SetParameters(myCommand, xiangmu, xh, shuliang.Text, jianjia, danxsou, yingsh, CStr(chengben), zhiban, zhuangtai, guige, fangshi, spleibie, danwei, CStr(youhui), _counter, CStr(kudan), CStr(maoli), yingyeyuan, yanse, fangshi, fangshi, huohao, pinpai)
                     myCommand.ExecuteNonQuery()
                     '数量更新
                     Dim youkucm As Decimal
@@ -214,16 +206,16 @@ Partial Public Class SalesForm
                     ' row's current values rather than the ones read for pricing.
                     myCommand.CommandText = "select shuliang,money,danjia,shoujiamoney,shoujia from kucun where tiaoma =?"
                     SetParameters(myCommand, xh)
-                    Dim mqyhr3 As System.Data.OleDb.OleDbDataReader
-                    mqyhr3 = myCommand.ExecuteReader
-                    While mqyhr3.Read
-                        youkucm = CType(mqyhr3.Item(0), Decimal)
-                        youm = CType(mqyhr3.Item(1), Decimal)
-                        younianhu = CType(mqyhr3.Item(2), Decimal)
-                        gouhuos = CType(mqyhr3.Item(3), Decimal)
-                        kudc = CType(mqyhr3.Item(4), Decimal)
+                    Dim stockreader As System.Data.OleDb.OleDbDataReader
+                    stockreader = myCommand.ExecuteReader
+                    While stockreader.Read
+                        youkucm = stockreader.Item(0)
+                        youm = stockreader.Item(1)
+                        jinjia = stockreader.Item(2)
+                        gouhuos = stockreader.Item(3)
+                        kudc = stockreader.Item(4)
                     End While
-                    mqyhr3.Close()
+                    stockreader.Close()
 
                     ' This local shadows the field and keeps the decimals: 10 - 2.5 leaves 7.5.
                     Dim kushu As Decimal '更新后的库存数量
@@ -232,34 +224,34 @@ Partial Public Class SalesForm
                     ' (money).
                     youk = (youkucm - CDec(shuliang.Text)) * danj
                     Dim kumoney As Decimal
-                    kumoney = (youkucm - CDec(shuliang.Text)) * younianhu
+                    kumoney = (youkucm - CDec(shuliang.Text)) * jinjia
                     myCommand.CommandText = "update kucun set shuliang=?,[money]=?,shoujiamoney=? where tiaoma =?"
                     SetParameters(myCommand, CStr(kushu), CStr(kumoney), CStr(youk), xh)
                     myCommand.ExecuteNonQuery()
 
 
                     Dim caigoujin As Integer '代表采购价格
-                    Dim renwe As String
-                    renwe = " 0"
+                    Dim jinjiadan As String
+                    jinjiadan = " 0"
                     caigoujin = 0
-                    Dim xiaoshoujin As Decimal
+                    Dim jinjiaxiaoshou As Decimal
                     ' Cost of the goods sold, to two decimals. Quantity 2 at cost 12.35 gives
                     ' 24.70.
-                    xiaoshoujin = FormatNumber(CDec(shuliang.Text) * younianhu, 2)
+                    jinjiaxiaoshou = FormatNumber(CDec(shuliang.Text) * jinjia, 2)
                     myCommand.CommandText = "insert into huizong(shijian,guige,xiangmu,bianhao,caigoushu,caigoujin,danwei,danjia,xiaoshoujin,shoujia,xiaoshoushu,yushuliang,[money],yumoney,leibie,cangku,yanse,jinjiacaigou,jinjiaxiaoshou) values (#" & Convert.ToDateTime(Now.ToString) & "#,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?)"
                     ' A sale carries no purchase, so the purchase quantity, amount and price are
                     ' all sent as 0.
-                    SetParameters(myCommand, guige1, xm9, xh, CStr(caigoujin), CStr(caigoujin), sh, CStr(caigoujin), danxsou, jianjia, shuliang.Text, CStr(kushu), CStr(kumoney), CStr(youk), kb, danweis, cangkunm1, renwe, CStr(xiaoshoujin))
+                    SetParameters(myCommand, guige, xiangmu, xh, CStr(caigoujin), CStr(caigoujin), danwei, CStr(caigoujin), danxsou, jianjia, shuliang.Text, CStr(kushu), CStr(kumoney), CStr(youk), spleibie, fangshi, yanse, jinjiadan, CStr(jinjiaxiaoshou))
                     myCommand.ExecuteNonQuery()
 
 
                     Dim dshy As DataSet
                     dshy = New DataSet
-                    myDataAdapter.SelectCommand.Parameters.Add("@zt", SqlDbType.NChar).Value = ziliao1
+                    myDataAdapter.SelectCommand.Parameters.Add("@zt", SqlDbType.NChar).Value = zhuangtai
                     myDataAdapter.SelectCommand.Parameters.Add("@qiantai", SqlDbType.VarChar).Value = Me._counter
                     myDataAdapter.SelectCommand.Parameters.Add("@cang", SqlDbType.NChar).Value = Trim(Label1.Text)
                     ' Lists every unprinted sale, whatever the counter.
-                    myDataAdapter.SelectCommand.CommandText = "select haoma as 条码,xiangmu as 商品名称,shuliang as 数量,yingshou as 金额,huohao as 货号 from xiaoshou where zhuangtai='" & ziliao1 & "'"
+                    myDataAdapter.SelectCommand.CommandText = "select haoma as 条码,xiangmu as 商品名称,shuliang as 数量,yingshou as 金额,huohao as 货号 from xiaoshou where zhuangtai='" & zhuangtai & "'"
                     myDataAdapter.Fill(dshy, "xiaoshou")
                     Me.DataGridView1.DataSource = dshy.Tables("xiaoshou")
                     ' Running discount total for the session: (list price - sold price) * quantity
@@ -304,7 +296,7 @@ Partial Public Class SalesForm
                 Exit Sub
             End Try
 
-            mtyhr1.Close()
+            pricereader.Close()
             bianhao.Focus()
             sqlconnection1.Close()
         Catch error3 As Exception

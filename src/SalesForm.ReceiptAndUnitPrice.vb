@@ -1,6 +1,5 @@
 Partial Public Class SalesForm
     Inherits System.Windows.Forms.Form
-#Region " Windows 窗体设计器生成的代码 "
     Private cshishou As Decimal
     Private dayinkong As String
     Private _receiptNo As String
@@ -15,8 +14,6 @@ Partial Public Class SalesForm
     Private prdazhe As String
     Private pguige, _goodsCode, pyanse As String
 
-#End Region
-
     ''' <summary>
     ''' Draws one receipt from every sale line still marked unprinted, then marks and clears those
     ''' lines and resets the form for the next sale. Rows start 20 below st and st grows by 25 per
@@ -30,13 +27,12 @@ Partial Public Class SalesForm
         prdazhe = "0"
         Dim st As Integer
         st = 105
-        Dim rukuh, zhuangtai As String
-        Dim k As Integer
+        Dim zhuangtai As String
         Dim zhuangt As String
         Dim tot As Integer
         tot = 5
-        Dim zhengzhengzheng As New ConnectionInfo
-        _counter = zhengzhengzheng.tai()
+        Dim zhucebiao As New ConnectionInfo
+        _counter = zhucebiao.tai()
         Dim myConnection As New OleDb.OleDbConnection("Provider=Microsoft.Jet.OLEDB.4.0;Data Source=d:\Data\zyjxc.mdb")
         myConnection.Open()
         Dim m_Command As New OleDb.OleDbCommand()
@@ -94,22 +90,20 @@ Partial Public Class SalesForm
         End If
 
 
-        pgonghao = zhengzhengzheng.name()
+        pgonghao = zhucebiao.name()
         dayinkong = "."
         e.Graphics.DrawString("前台收银：" & pgonghao, fontItem, System.Drawing.Brushes.Black, tot, st + 160)
         ' A lone dot is drawn 50 below the cashier line, the last mark on the page.
         e.Graphics.DrawString(dayinkong, fontItem, System.Drawing.Brushes.Black, tot, st + 210)
 
 
-        rukuh = zhengzhengzheng.ruku()
-        k = rukuh.Length
         zhuangtai = "已打印"
         ' The printed lines are marked here, before the delete below. That delete matches only the
         ' unprinted status, so these lines are not removed by it.
         m_Command.CommandText = "update xiaoshou set zhuangtai='" & zhuangtai & "' where zhuangtai='" & zhuangt & "'"
         m_Command.ExecuteNonQuery()
 
-        _counter = zhengzhengzheng.tai()
+        _counter = zhucebiao.tai()
         Dim myDataSet As New DataSet
         Dim zhexian As New OleDb.OleDbCommand
         zhexian.Connection = myConnection

@@ -106,7 +106,7 @@ Partial Public Class SalesForm
                     Dim danwei As String
                     Dim yanse As String
                     Dim spleibie As String
-                    Dim tiaoma As String
+                    Dim huohao As String
                     Dim pinpai As String
                     Try
                         drs = excoms.ExecuteReader
@@ -122,7 +122,7 @@ Partial Public Class SalesForm
                             spleibie = drs(6)
                             guige = drs(7)
                             yanse = drs(8)
-                            tiaoma = drs(9)
+                            huohao = drs(9)
                             pinpai = drs(10)
                         End While
                         drs.Close()
@@ -134,12 +134,12 @@ Partial Public Class SalesForm
                         ' non-numeric price throws here, and the inner handler shows the data error.
                         cd = Math.Round(CDec(danjia.Text), 1)
 
-                        Dim Radiobutton4 As String
-                        Radiobutton4 = ma.jibie
+                        Dim jibie As String
+                        jibie = ma.jibie
 
                         ' A discount applies only when jibie is "是" and the card label is one of
                         ' the four below. Otherwise cd stays the typed price.
-                        If Trim(Radiobutton4) = "是" Then '判断vip打折
+                        If Trim(jibie) = "是" Then '判断vip打折
                             If Trim(Label17.Text) = "白金卡" Then
                                 danjia.Text = Math.Round(_unitPrice * 80 / 100, 1)
                                 cd = Math.Round(_unitPrice * 80 / 100, 1)
@@ -158,11 +158,6 @@ Partial Public Class SalesForm
                         Dim xjin As String
                         xjin = Math.Round((cd * CDec(shuliang.Text)), 1)
                         jilushu += 1 '记录数
-                        Dim bianhaoText As String
-                        bianhaoText = bianhao.Text
-
-                        Dim dtn As String
-                        dtn = Now.ToString
                         yingshou.Text = Math.Round(cd * CDec(shuliang.Text), 1)
                         '应收
                         Dim jine As String
@@ -185,10 +180,6 @@ Partial Public Class SalesForm
                         End If
                         Dim price As String
                         price = cd
-                        Dim spyanse As String
-                        spyanse = yanse
-                        Dim spguige As String
-                        spguige = guige
                         Dim llk As String
                         llk = "未打印"
                         Dim fangshi As String
@@ -241,7 +232,7 @@ Partial Public Class SalesForm
                         ' "01". yingshou and money both receive the rounded line total. zhuangtai
                         ' "未打印" is what makes the line show in the grid further down.
                         excoms.CommandText = "insert into xiaoshou(shijian,xiangmu,haoma,shuliang,danjia,yingshou,[money],chengben,zhiban,zhuangtai,guige,cangku,leibie,danwei,youhui,qiantai,jinjia,maoli,yingyeyuan,yanse,kehu,fangshi,huohao,pinpai)values(#" & Convert.ToDateTime(Now.ToString) & "#,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?)"
-                        SetTextParameters(excoms, xiangmu, biao, shuliang.Text, price, xjin, jine, danwei1, zhiban, llk, spguige, fangshi, spleibie, danwei2, ying, _counter, kudan, xlem, yingyeyuan, spyanse, fangshi, fangshi, tiaoma, pinpai)
+                        SetTextParameters(excoms, xiangmu, biao, shuliang.Text, price, xjin, jine, danwei1, zhiban, llk, guige, fangshi, spleibie, danwei2, ying, _counter, kudan, xlem, yingyeyuan, yanse, fangshi, fangshi, huohao, pinpai)
                         ' Each statement commits on its own. A failure after this insert leaves
                         ' the sale row in place while the stock update and summary row are not
                         ' written.
@@ -286,7 +277,7 @@ Partial Public Class SalesForm
                         ' is the cost at purchase price rounded to two places. cangku again
                         ' receives "01".
                         excoms.CommandText = "insert into huizong(shijian,guige,xiangmu,bianhao,caigoushu,caigoujin,danwei,danjia,xiaoshoujin,shoujia,xiaoshoushu,yushuliang,[money],yumoney,leibie,cangku,yanse,jinjiacaigou,jinjiaxiaoshou) values (#" & Convert.ToDateTime(Now.ToString) & "#,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?)"
-                        SetTextParameters(excoms, spguige, xiangmu, biao, caigounum, caigounum, danwei, caigounum, xjin, price, shuliang.Text, wzs, pcmjm, txj, spleibie, fangshi, spyanse, jinjiadan, caigoujin)
+                        SetTextParameters(excoms, guige, xiangmu, biao, caigounum, caigounum, danwei, caigounum, xjin, price, shuliang.Text, wzs, pcmjm, txj, spleibie, fangshi, yanse, jinjiadan, caigoujin)
                         excoms.ExecuteNonQuery()
 
 
@@ -435,7 +426,7 @@ Partial Public Class SalesForm
                         Dim danwei As String
                         Dim yanse As String
                         Dim spleibie As String
-                        Dim tiaoma As String
+                        Dim huohao As String
                         Dim pinpai As String
                         Try
                             drs = excoms.ExecuteReader
@@ -449,7 +440,7 @@ Partial Public Class SalesForm
                                 spleibie = drs(6)
                                 guige = drs(7)
                                 yanse = drs(8)
-                                tiaoma = drs(9)
+                                huohao = drs(9)
                                 pinpai = drs(10)
                             End While
                             drs.Close()
@@ -457,7 +448,7 @@ Partial Public Class SalesForm
                             Label12.Text = xiangmu
                             leibie.Text = spleibie
                             linshidj = _unitPrice
-                            Label4.Text = tiaoma
+                            Label4.Text = huohao
                             ' Sets the sale unit to the stock unit, so a later sale converts only
                             ' after the user changes this box.
                             ComboBox3.Text = danwei
@@ -468,23 +459,13 @@ Partial Public Class SalesForm
                                 danjia.Text = Math.Round(_unitPrice, 1)
                                 cd = Convert.ToInt32(_unitPrice)
                             Else
-                                cd = CInt(CStr(Math.Round(CDec(danjia.Text), 1)))
+                                cd = CInt(Math.Round(CDec(danjia.Text), 1))
                             End If
 
-                            Dim Radiobutton4 As String
-                            Radiobutton4 = ma.jibie
-                            Dim biaoma As String
-                            biaoma = bianhao.Text
-                            Dim dtn As String
-                            dtn = Now.ToString
-                            Dim dly As String
-                            dly = ma.name()
                             _counter = ma.tai
                             jilushu += 1 '记录数
                             excon.Close()
                             excon.Dispose()
-                            Dim baojing As Integer
-                            baojing = ma.baojing() '取得报警数量
                             danjia.Focus()
                             danjia.SelectAll()
                         Catch ex As Exception
