@@ -23,12 +23,6 @@ Public Class CardIssueForm
             mhuiyuanka.Connection = sqlconnection1
             Dim newtime As Date = Now
             Dim sdate As String = DateTimePicker1.Value.ToString
-            Dim zjf As String = TextBox6.Text
-            Dim zjfm As String = TextBox3.Text
-            Dim cue As String = TextBox6.Text
-
-            Dim dianhua As String = TextBox4.Text
-            Dim cardleixing As String = ComboBox1.Text
             Dim cardleixingt As String = "普通卡"
 
             '检查是否已存在
@@ -98,12 +92,6 @@ Public Class CardIssueForm
                 mhuiyuanka.Connection = sqlconnection1
                 Dim newtime As Date = Now
                 Dim sdate As String = DateTimePicker1.Value.ToString
-                Dim zjf As String = TextBox6.Text
-                Dim zjfm As String = TextBox3.Text
-                Dim cue As String = TextBox6.Text
-
-                Dim dianhua As String = TextBox4.Text
-                Dim cardleixing As String = ComboBox1.Text
                 Dim cardleixingt As String = "普通卡"
 
                 '检查是否已存在
@@ -194,9 +182,6 @@ Public Class CardIssueForm
         If TextBox2.Text = "" Then
             Exit Sub
         End If
-        Dim zh As New ConnectionInfo
-        Dim connstr As String
-        connstr = zh.strr & "initial catalog = fzcard"
         Dim sqlconnection As New OleDbConnection("Provider=Microsoft.Jet.OLEDB.4.0;Data Source=d:\Data\zyjxc.mdb")
         sqlconnection.Open()
         Dim macmd As OleDbCommand = New OleDbCommand

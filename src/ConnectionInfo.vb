@@ -33,21 +33,8 @@ Public Class ConnectionInfo
         Return CInt(setting("baojing"))
     End Function
 
-    Public Function fangshi() As String
-        Return setting("fangshi")
-    End Function
-
-    Public Function ruku() As String
-        Return setting("ruku")
-    End Function
-
     ''' <summary>SQL Server connection prefix; callers append "initial catalog = ...".</summary>
     Public Function str() As String
         Return setting("str")
-    End Function
-
-    ''' <summary>SQL Server connection prefix for the card catalog.</summary>
-    Public Function strr() As String
-        Return setting("strr")
     End Function
 End Class

@@ -58,9 +58,6 @@ Public Class MemberCardPointsForm
         Dim cardkey1 As String
         If e.KeyChar = Chr(13) Then
             Try
-                Dim zs As New ConnectionInfo
-                Dim constr As String
-                constr = zs.strr & "initial catalog = fzcard"
                 Dim con1 As New OleDbConnection("Provider=Microsoft.Jet.OLEDB.4.0;Data Source=d:\Data\zyjxc.mdb")
                 con1.Open()
                 Dim com1 As New OleDbCommand
@@ -135,9 +132,8 @@ Public Class MemberCardPointsForm
                 strr = str1
                 Dim zs As New ConnectionInfo
 
-                Dim kd, jj, jiaojie As String
+                Dim kd, jj As String
                 kd = zs.name
-                jiaojie = ""
                 jj = zs.jibie
                 If Trim(jj) = "是" Then
                     If Trim(Me.Label8.Text) = "钻石卡" Then
@@ -160,10 +156,6 @@ Public Class MemberCardPointsForm
                     im = CDec(TextBox3.Text)
                 End If
                 zhiban = kd
-                Dim chushi1 As Decimal
-                chushi1 = 0
-                Dim nownew As Date
-                nownew = Now
                 prjin = CDec(TextBox3.Text)
                 Button5.Focus()
             Catch ex As Exception
@@ -178,9 +170,6 @@ Public Class MemberCardPointsForm
 
     Private Sub Button4_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button4.Click
         If TextBox2.Text = "" Then Exit Sub
-        Dim zs As New ConnectionInfo
-        Dim constr As String
-        constr = zs.strr & "initial catalog = fzcard"
         Dim con1 As New OleDbConnection("Provider=Microsoft.Jet.OLEDB.4.0;Data Source=d:\Data\zyjxc.mdb")
         con1.Open()
         Try
@@ -264,17 +253,12 @@ Public Class MemberCardPointsForm
             con1.Open()
             Dim com1 As New OleDbCommand
             com1.Connection = con1
-            Dim kd, jiaojie, jj As String
+            Dim kd, jj As String
             Dim jine As Decimal
             kd = zs.name
-            jiaojie = ""
             jj = zs.jibie
             jine = CDec(TextBox3.Text)
             zhiban = kd
-            Dim chushi1 As Decimal
-            chushi1 = 0
-            Dim nownew As Date
-            nownew = Now
             Dim newjifen As String
             newjifen = jine + CDec(Label14.Text)
             com1.CommandText = "insert into xiaofei(shijian,fangshi,cardkey,xiangmu,[money],zhiban,jifen,nam)" _
