@@ -45,15 +45,12 @@ Public Class yingfukuan
             dsc.Clear()
             Dim str As New ConnectionInfo
             Dim cn As SqlConnection
-            Dim cmd As SqlCommand
             Dim dscc As DataSet
             Dim CmdS As SqlDataAdapter
             cn = New SqlConnection(str.str & "initial catalog = fuzhuang")
             Dim reader As SqlDataReader
             Dim sr As Decimal
             cn.Open()
-            cmd = New SqlCommand
-            cmd.Connection = cn
             dscc = New DataSet
             cmc.SelectCommand = New SqlCommand
             cmc.SelectCommand.Connection = cn
