@@ -145,17 +145,17 @@ Public Class CardIssueForm
             '求限制
             Dim mdaoru As OleDbCommand = New OleDbCommand
             mdaoru.Connection = sqlconnection2
-            Dim tuichu As Integer
+            Dim faka As Integer
             Dim userName As String = zh.name
             Dim miyaor As OleDbCommand = New OleDbCommand
             miyaor.Connection = sqlconnection2
             miyaor.CommandText = "select faka from yonghu where xingming=?"
             miyaor.Parameters.AddWithValue("@xingming", userName)
-            Dim miyareaderer As OleDbDataReader = miyaor.ExecuteReader
-            miyareaderer.Read()
-            tuichu = miyareaderer.Item(0)
-            miyareaderer.Close()
-            If tuichu = 0 Then
+            Dim fakareader As OleDbDataReader = miyaor.ExecuteReader
+            fakareader.Read()
+            faka = fakareader.Item(0)
+            fakareader.Close()
+            If faka = 0 Then
                 MessageBox.Show("没有权限")
                 sqlconnection2.Close()
                 sqlconnection2.Dispose()

@@ -276,10 +276,10 @@ Public Class MemberCardPointsForm
             jj = zs.jibie
             If jj = "是" Then
                 Dim leixin As String
-                Dim teshu As Integer
-                teshu = CInt(jifen) + CInt(TextBox3.Text)
+                Dim bijiao As Integer
+                bijiao = CInt(jifen) + CInt(TextBox3.Text)
                 Dim zhekoum As New CardTierCalculator
-                leixin = zhekoum.leixing(teshu)
+                leixin = zhekoum.leixing(bijiao)
                 com1.CommandText = "update huiyuanka set yhfangshi='" & leixin & "' where cardkey=?"
                 com1.ExecuteNonQuery()
             End If

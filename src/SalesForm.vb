@@ -184,11 +184,11 @@ Partial Public Class SalesForm
                         llk = "未打印"
                         Dim fangshi As String
                         fangshi = "01"
-                        Dim ying As Decimal
+                        Dim youhui As Decimal
                         ' Discount given on this line, e.g. list price 25, cd 20, quantity 3 gives
                         ' 15.
-                        ying = (_unitPrice * CDec(shuliang.Text)) - (cd * CDec(shuliang.Text))
-                        ying = Math.Round(ying, 1)
+                        youhui = (_unitPrice * CDec(shuliang.Text)) - (cd * CDec(shuliang.Text))
+                        youhui = Math.Round(youhui, 1)
                         Dim commt As String
                         commt = Trim(ComboBox3.Text)
                         Dim alen As Integer
@@ -200,7 +200,7 @@ Partial Public Class SalesForm
                         wry.Read()
                         alen = wry(0)
                         wry.Close()
-                        Dim xlem As Decimal
+                        Dim maoli As Decimal
                         Dim danwei1 As Decimal
                         ' Conversion applies only when such a row exists and the chosen unit
                         ' differs from the stock unit. ComboBox3 is preset to the stock unit, so
@@ -220,10 +220,10 @@ Partial Public Class SalesForm
                             ' margin is 60 − 15 = 45. A shuzhi of 0 throws before anything is
                             ' written.
                             danwei1 = (kudan * CDec(shuliang.Text)) * (1 / shuzhi)
-                            xlem = (cd * CDec(shuliang.Text)) - ((kudan * CDec(shuliang.Text)) * (1 / shuzhi))
+                            maoli = (cd * CDec(shuliang.Text)) - ((kudan * CDec(shuliang.Text)) * (1 / shuzhi))
                         Else
                             danwei1 = kudan * CDec(shuliang.Text)
-                            xlem = (cd * CDec(shuliang.Text)) - (kudan * CDec(shuliang.Text))
+                            maoli = (cd * CDec(shuliang.Text)) - (kudan * CDec(shuliang.Text))
                         End If
                         Dim danwei2 As String
                         danwei2 = Trim(ComboBox3.Text)
@@ -232,7 +232,7 @@ Partial Public Class SalesForm
                         ' "01". yingshou and money both receive the rounded line total. zhuangtai
                         ' "未打印" is what makes the line show in the grid further down.
                         excoms.CommandText = "insert into xiaoshou(shijian,xiangmu,haoma,shuliang,danjia,yingshou,[money],chengben,zhiban,zhuangtai,guige,cangku,leibie,danwei,youhui,qiantai,jinjia,maoli,yingyeyuan,yanse,kehu,fangshi,huohao,pinpai)values(#" & Convert.ToDateTime(Now.ToString) & "#,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?)"
-                        SetTextParameters(excoms, xiangmu, biao, shuliang.Text, price, xjin, jine, danwei1, zhiban, llk, guige, fangshi, spleibie, danwei2, ying, _counter, kudan, xlem, yingyeyuan, yanse, fangshi, fangshi, huohao, pinpai)
+                        SetTextParameters(excoms, xiangmu, biao, shuliang.Text, price, xjin, jine, danwei1, zhiban, llk, guige, fangshi, spleibie, danwei2, youhui, _counter, kudan, maoli, yingyeyuan, yanse, fangshi, fangshi, huohao, pinpai)
                         ' Each statement commits on its own. A failure after this insert leaves
                         ' the sale row in place while the stock update and summary row are not
                         ' written.
