@@ -6,7 +6,7 @@ Public Class TransferQueryForm
     End Sub
 
     ''' <summary>
-    ''' Lists transfers whose time falls from 00:00:01 on the start date through 23:59:59 on the end
+    ''' Lists transfers whose time falls from 00:00:00 on the start date through 23:59:59 on the end
     ''' date. Picking the 5th to the 7th covers three whole days. A start after the end returns no
     ''' rows.
     ''' </summary>
@@ -19,7 +19,7 @@ Public Class TransferQueryForm
         strConnection = near & "initial catalog = fuzhuang"
         Dim myConnection As New SqlClient.SqlConnection(strConnection)
         myConnection.Open()
-        Dim dayy As Date = New DateTime(DateTimePicker1.Value.Year, DateTimePicker1.Value.Month, DateTimePicker1.Value.Day, 0, 0, 1)
+        Dim dayy As Date = New DateTime(DateTimePicker1.Value.Year, DateTimePicker1.Value.Month, DateTimePicker1.Value.Day, 0, 0, 0)
         Dim jdd As DateTime = New DateTime(DateTimePicker2.Value.Year, DateTimePicker2.Value.Month, DateTimePicker2.Value.Day, 23, 59, 59)
         Dim pAdapter1 As New SqlClient.SqlDataAdapter
         Dim pCommand1 As New SqlClient.SqlCommand

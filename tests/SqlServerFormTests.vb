@@ -65,6 +65,7 @@ Public Class SqlServerFormTests
     <Fact>
     Public Sub TransfersBetweenTwoDatesInWholeDays()
         h.Exec("insert into tiaohuo values('2026-12-04 23:59:00','A0',1,10,'调入','01','02');" &
+               "insert into tiaohuo values('2026-12-05 00:00:00','A4',4,40,'调入','01','02');" &
                "insert into tiaohuo values('2026-12-05 00:00:30','A1',3,1234.5,'调入','01','02');" &
                "insert into tiaohuo values('2026-12-07 23:59:00','A2',2,20,'调出','01','03');" &
                "insert into tiaohuo values('2026-12-08 00:00:30','A3',1,10,'调入','01','02')", "fuzhuang.db")
@@ -74,6 +75,6 @@ Public Class SqlServerFormTests
         form.Button1.PerformClick()
         Dim table = CType(form.DataGrid1.DataSource, DataSet).Tables("tiaohuo")
         Assert.Equal("时间", table.Columns(0).ColumnName)
-        Assert.Equal({"2026-12-05 00:00:30|A1|3.00|1,234.50|调入|01|02", "2026-12-07 23:59:00|A2|2.00|20.00|调出|01|03"}, Harness.Cells(table))
+        Assert.Equal({"2026-12-05 00:00:00|A4|4.00|40.00|调入|01|02", "2026-12-05 00:00:30|A1|3.00|1,234.50|调入|01|02", "2026-12-07 23:59:00|A2|2.00|20.00|调出|01|03"}, Harness.Cells(table))
     End Sub
 End Class
